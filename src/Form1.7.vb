@@ -1,0 +1,164 @@
+Option Strict Off
+Option Explicit On
+Imports VB = Microsoft.VisualBasic
+Imports Microsoft.VisualBasic.Compatibility
+Imports System.Drawing.Printing
+Partial Friend Class Form1
+	Inherits System.Windows.Forms.Form
+
+	'Access.LabelからSVFTextへ変換します．
+	Private Function convertLabel2SVFText2(ByRef ctl As Access.Control) As String
+		Dim obj As New Converter
+		Dim retstr As String = ""
+		Dim i, L, T As Integer
+		Dim innerText As String = ""
+		Dim SVFName As SVFText
+
+		SVFName = obj.getSVFText(ctl)
+		If Opt(0).Checked = True Then
+		Else
+		End If
+
+		' Twips are summed before conversion, and CShort rounds the millimetre value and
+		' throws OverflowException above 32767.
+		T = CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + ctl.Top))
+		L = CShort(mdConverter.TwipToMm(RptLeftMargin + ctl.Left))
+
+		innerText = "<text x=" & WQuort & L & WQuort
+		innerText = innerText & " y=" & WQuort & T & WQuort
+		innerText = innerText & " font-size=" & WQuort & CShort(mdConverter.TwipToMm((ctl.Height))) & WQuort
+		innerText = innerText & " width=" & WQuort & CShort(mdConverter.TwipToMm((ctl.Width))) & WQuort
+
+		'Access.Labelにはフィールドが無い為フィールドに格納されている色等を取得する事が出来ない
+		'for Access.Label
+		'label似は色指定がない。
+		innerText = innerText & " fill=" & WQuort & "black" & WQuort
+		innerText = innerText & " stroke=" & WQuort & "none" & WQuort
+
+		'font-family
+		innerText = innerText & " font-family=" & WQuort & "'" & ctl.FontName & "'" & WQuort
+		' Values 0 and 1 add no text-anchor, so the SVG default start anchor applies.
+		Select Case ctl.TextAlign
+			'Microsoftのヘルプでは
+			'0 = Variant の設定に従う
+			'1 = 左詰め
+			'2 = 中央
+			'3 = 右詰め
+			'4 = 両端揃え
+			'但し、ちゃんと値を見てみると
+			'1 = 左詰め
+			'2 = 中央
+			'3 = 右詰め
+			'4 = 両端揃え
+			Case 0
+			Case 1
+			Case 2
+				innerText = innerText & " text-anchor=" & WQuort & "middle" & WQuort
+			Case 3
+				innerText = innerText & " text-anchor=" & WQuort & "end" & WQuort
+			Case 4
+				'両端
+				innerText = innerText & " textLength=" & WQuort & CShort(mdConverter.TwipToMm((ctl.Width))) & WQuort
+				innerText = innerText & " lengthAdjust=" & WQuort & "spacingAndGlyphs" & WQuort
+		End Select
+		innerText = innerText & ">" & ctl.Caption & "</text>" & vbNewLine
+
+		'出力
+		'名称<text x='1' y='1' font-size='10' font-weight="normal" text-anchor='middle'>課題名</text>
+		strJavaDoc = strJavaDoc & "            out.println(" & WQuort & "<text x='" & L & "' y='" & T & "'"
+		strJavaDoc = strJavaDoc & " font-size='" & CShort(mdConverter.TwipToMm(ctl.Height)) & "'"
+		strJavaDoc = strJavaDoc & " width='" & CShort(mdConverter.TwipToMm(ctl.Width)) & "'"
+		strJavaDoc = strJavaDoc & " fill='black'"
+		strJavaDoc = strJavaDoc & " stroke='none'"
+		strJavaDoc = strJavaDoc & " font-family='" & ctl.FontName & "'"
+
+		' This branch must stay in step with the SVG branch above so both outputs align the
+		' same way.
+		Select Case ctl.TextAlign
+			Case 0
+			Case 1
+			Case 2
+				strJavaDoc = strJavaDoc & " text-anchor='middle'"
+			Case 3
+				strJavaDoc = strJavaDoc & " text-anchor='end'"
+			Case 4
+				'両端揃え
+				strJavaDoc = strJavaDoc & " textLength='" & CShort(mdConverter.TwipToMm((ctl.Width))) & "'"
+				strJavaDoc = strJavaDoc & " lengthAdjust='spacingAndGlyphs'"
+
+		End Select
+		' The whole element sits inside one Java string literal, so attributes here use single
+		' quotes rather than WQuort.
+		strJavaDoc = strJavaDoc & ">" & ctl.Caption & "</text>" & WQuort & ");" & vbNewLine
+
+		'=================================================================================================
+		'呼び出し元の繰り返し指定がある場合 
+		If ctl.Section = 0 Then
+			'Section 0のDetailのみフィールドの繰り返し対応
+			If llngDetailSectionRepeatCount > 1 Then
+				' The first copy was already written above, so a count of 3 adds only copies 1
+				' and 2.
+				For i = 1 To llngDetailSectionRepeatCount - 1
+					'繰り返し
+					T = CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + ctl.Top + sectionHeightList(0) * i))
+					'名称<text x='1' y='1' font-size='10' font-weight="normal" text-anchor='middle'>課題名</text>
+					innerText = innerText & "<text x=" & WQuort & L & WQuort
+					innerText = innerText & " y=" & WQuort & T & WQuort
+					innerText = innerText & " font-size=" & WQuort & CShort(mdConverter.TwipToMm(ctl.Height)) & WQuort
+					innerText = innerText & " width=" & WQuort & CShort(mdConverter.TwipToMm(ctl.Width)) & WQuort
+
+					'for Access.Label
+					'label似は色指定がない。
+					innerText = innerText & " fill=" & WQuort & "black" & WQuort
+					innerText = innerText & " stroke=" & WQuort & "none" & WQuort
+
+					'font-family
+					innerText = innerText & " font-family=" & WQuort & "'" & ctl.FontName & "'" & WQuort
+					Select Case ctl.TextAlign
+						Case 0
+						Case 1
+						Case 2
+							innerText = innerText & " text-anchor=" & WQuort & "middle" & WQuort
+						Case 3
+							innerText = innerText & " text-anchor=" & WQuort & "end" & WQuort
+						Case 4
+							'両端
+							innerText = innerText & " textLength=" & WQuort & CShort(mdConverter.TwipToMm((ctl.Width))) & WQuort
+							innerText = innerText & " lengthAdjust=" & WQuort & "spacingAndGlyphs" & WQuort
+					End Select
+					' Copies get the index appended to the caption, so copy 1 reads Caption &
+					' "1" while the first one has no suffix.
+					innerText = innerText & ">" & ctl.Caption & i & "</text>" & vbNewLine
+
+					'出力
+					'名称<text x='1' y='1' font-size='10' font-weight="normal" text-anchor='middle'>課題名</text>
+					strJavaDoc = strJavaDoc & "            out.println(" & WQuort & "<text x='" & L & "' y='" & T & "'"
+					strJavaDoc = strJavaDoc & " font-size='" & CShort(mdConverter.TwipToMm(ctl.Height)) & "'"
+					strJavaDoc = strJavaDoc & " width='" & CShort(mdConverter.TwipToMm(ctl.Width)) & "'"
+					strJavaDoc = strJavaDoc & " fill='black'"
+					strJavaDoc = strJavaDoc & " stroke='none'"
+					strJavaDoc = strJavaDoc & " font-family='" & ctl.FontName & "'"
+					Select Case ctl.TextAlign
+						Case 0
+						Case 1
+						Case 2
+							strJavaDoc = strJavaDoc & " text-anchor='middle'"
+						Case 3
+							strJavaDoc = strJavaDoc & " text-anchor='end'"
+						Case 4
+							'両端揃え
+							strJavaDoc = strJavaDoc & " textLength='" & CShort(mdConverter.TwipToMm((ctl.Width))) & "'"
+							strJavaDoc = strJavaDoc & " lengthAdjust='spacingAndGlyphs'"
+
+					End Select
+					strJavaDoc = strJavaDoc & ">" & ctl.Caption & i & "</text>" & WQuort & ");" & vbNewLine
+				Next i
+			End If
+		End If
+		SVFName = Nothing
+		retstr = innerText
+		' Only the SVG text is returned, and the Java lines build up in strJavaDoc across
+		' calls.
+		convertLabel2SVFText2 = retstr
+	End Function
+End Class
