@@ -4,13 +4,6 @@ Option Explicit On
 Partial Friend Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Shared m_vb6FormDefInstance As Form1
-    Private Shared m_InitializingDefInstance As Boolean
-    Dim objAccess As Object
-    Public WithEvents ChkJAVA As System.Windows.Forms.CheckBox
-    Public WithEvents ChkPXD As System.Windows.Forms.CheckBox
-    Public WithEvents lstMessage As System.Windows.Forms.CheckedListBox
-
     Public Shared Property DefInstance() As Form1
         Get
             ' A disposed instance is replaced. The flag marks that the constructor is running for
@@ -142,6 +135,7 @@ Partial Friend Class Form1
         Dim dbs As DAO.Database
         Dim conts As DAO.Container
         Dim cont As DAO.Document
+        Dim lngCount As Integer
         ' The second argument True opens the file exclusively, so this fails while another session
         ' holds it open.
         dbs = UpgradeSupport.AccessApplication_definst.DBEngine.Workspaces(0).OpenDatabase(strFileName, True, False, ";PWD=")
@@ -151,6 +145,9 @@ Partial Friend Class Form1
             Dim strReportFName As String
             strReportFName = cont.Name
             UpgradeSupport.AccessApplication_definst.DoCmd.TransferDatabase(Access.AcDataTransferType.acImport, "Microsoft Access", strFileName, Access.AcObjectType.acReport, strReportFName, strReportFName)
+            ReDim Preserve reportList(lngCount)
+            reportList(lngCount) = strReportFName
+            lngCount = lngCount + 1
             showMessage(Now() & " 【" & cont.Name & "】 レポートをインポートしました。")
         Next cont
 
@@ -159,6 +156,7 @@ Partial Friend Class Form1
         dbs.Close()
         dbs = Nothing
 
+        importReport = lngCount
 
     End Function
 
@@ -405,6 +403,75 @@ Partial Friend Class Form1
     'ボタンｸﾘｯｸ ////////////////////////////////////////////////////////////////////////////////
     Private Sub cmdImport_Click()
     End Sub
+
+    'レポート取得
+    Private Sub Command2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command2.Click
+        dlgCommonDialog.FileName = ""
+        dlgCommonDialog.Filter = "Access データベース (*.mdb)|*.mdb"
+        dlgCommonDialog.ShowOpen()
+        ' キャンセルされた場合は何もしない
+        If dlgCommonDialog.FileName = "" Then Exit Sub
+
+        Text1.Text = dlgCommonDialog.FileName
+        If importReport(Text1.Text) > 0 Then cmdConvert.Enabled = True
+    End Sub
+
+    '作成
+    Private Sub cmdConvert_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdConvert.Click
+        Dim i As Integer
+        For i = 0 To UBound(reportList)
+            convertReport(reportList(i))
+            deleteReport(reportList(i))
+        Next i
+        ' レポートは Access から削除したので、次のレポート取得まで作成できない
+        cmdConvert.Enabled = False
+    End Sub
+
+    '終了
+    Private Sub CmdEnd_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdEnd.Click
+        Me.Close()
+    End Sub
+
+    '起動時に設定ファイル（カラーパレット、デフォルト色、フォント設定）を読み込む
+    Private Sub Form1_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+        Dim xmlDoc As New System.Xml.XmlDocument
+        Dim node As System.Xml.XmlNode
+
+        xmlDoc.Load(System.IO.Path.Combine(System.AppDomain.CurrentDomain.BaseDirectory, "Setting.xml"))
+        For Each node In xmlDoc.SelectNodes("/Setting/ColorPalette/*")
+            setColorPaletteList(node.Name, node.InnerText)
+        Next node
+        For Each node In xmlDoc.SelectNodes("/Setting/DefaultColors/*")
+            setDefaultColorsList(node.Name, node.InnerText)
+        Next node
+        For Each node In xmlDoc.SelectNodes("/Setting/FontSetting/*")
+            setFontSetting(node.Name, node.InnerText)
+        Next node
+    End Sub
+
+    '出力先フォルダ（データベースファイルのフォルダ）を返す。末尾は区切り文字
+    Private Function getWorkFolderName() As String
+        getWorkFolderName = System.IO.Path.GetDirectoryName(Text1.Text) & System.IO.Path.DirectorySeparatorChar
+    End Function
+
+    'SVFオブジェクトの番号を初期化する
+    Private Function resetSvfObjectNo() As Integer
+        svfTextNo = 0
+        svfLineNo = 0
+        svfBoxNo = 0
+    End Function
+
+    '各セクションの高さを sectionHeightList に設定する。レポートに無いセクションは 0
+    Private Function setSectionHeightList(ByRef rpt As Access.Report) As Integer
+        Dim i As Short
+        For i = 0 To 24
+            Try
+                sectionHeightList(i) = rpt.Section(i).Height
+            Catch
+                sectionHeightList(i) = 0
+            End Try
+        Next i
+    End Function
 
 
 End Class

@@ -1,8 +1,6 @@
 Partial Friend Class Form1
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents Label3 As System.Windows.Forms.Label
-
     '-------------------------------------------------------------------------------
 	' 機能      : 帳票Designの変換（テストプログラム）
 	'           : 対象帳票と比較用帳票をデザインビューで開く

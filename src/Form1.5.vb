@@ -1,10 +1,6 @@
 Partial Friend Class Form1
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents 認証チェック As System.Windows.Forms.CheckBox
-    Public WithEvents txtPass As System.Windows.Forms.TextBox
-    Public WithEvents txtUserName As System.Windows.Forms.TextBox
-
     ''' <summary>
     ''' Writes the paper header for the print-server markup. It appends the same elements to
     ''' strJavaDoc as out.println calls, so the two outputs must stay in step. A Direction other

@@ -4,7 +4,6 @@ Imports System.IO
 
 Partial Friend Class Form1
 	Inherits System.Windows.Forms.Form
-	Public WithEvents Opt As Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray
 #Region "Labelオブジェクト変換処理"
 	''' <summary>
 	''' Returns the label as a text element and appends the same label to strJavaDoc as a Java

@@ -8,7 +8,7 @@ Partial Friend Class Form1
 	'' Возвращаемые значения: строка с текстом SVG
 	'' История:
 	''  2009.04.16 - Разработка метода
-	Private Function convertLabel2SVFBox(ByRef ctl As Access.Control) As String
+	Private Function convertLabel2SVFBox(ByRef ctl As Access.Control, Optional ByVal svfl As SVFBox = Nothing) As String
 		Dim oConv As New Converter
 		convertLabel2SVFBox = ""
 
@@ -22,7 +22,7 @@ Partial Friend Class Form1
 			Exit Function
 		End If
 		
-		Dim svfl As SVFBox = oConv.getSVFBoxFromLabel(ctl)
+		If svfl Is Nothing Then svfl = oConv.getSVFBoxFromLabel(ctl)
 
 		' The SVG text and the Java statement are built side by side. Every attribute added to res
 		' must also be added to strJavaDoc so both outputs match. Each coordinate goes through
@@ -93,5 +93,10 @@ Partial Friend Class Form1
 		svfl = Nothing
 		
 		convertLabel2SVFBox = res
+	End Function
+
+	' テキストボックスの枠線を、ラベルと同じく Box に変換する
+	Private Function convertTextBox2SVFBox(ByRef ctl As Access.Control) As String
+		convertTextBox2SVFBox = convertLabel2SVFBox(ctl, New Converter().getSVFBoxFromTextBox(ctl))
 	End Function
 End Class

@@ -85,6 +85,6 @@ Partial Friend Class Form1
 	Private fileName As String
 
     '-- DAO Interop Assembly(Versions = 3.6)を使用-------------------------------------
-    Private objAccess As Object    'アクセスDB用オブジェクト変数
+    Private objAccess As Object = UpgradeSupport.AccessApplication_definst    'アクセスDB用オブジェクト変数
     '------------------------------------------------------------
 End Class

@@ -40,6 +40,20 @@ Module PublicVariables
 
   Public llngDetailSectionRepeatCount As Integer
 
+  ''' <summary>
+  ''' The output format, by the index of the Opt radio buttons.
+  ''' </summary>
+  Public Enum enumFormat
+    SVF = 0
+  End Enum
+
+  ''' <summary>
+  ''' Access's section numbers; the detail section is 0.
+  ''' </summary>
+  Public Enum enumSection
+    Detail = 0
+  End Enum
+
 
   Public lngSyousaiHi As Integer
 
