@@ -136,11 +136,11 @@ Partial Friend Class Form1
         Dim conts As DAO.Container
         Dim cont As DAO.Document
         Dim lngCount As Integer
-        ' The second argument True opens the file exclusively, so this fails while another session
-        ' holds it open.
-        dbs = UpgradeSupport.AccessApplication_definst.DBEngine.Workspaces(0).OpenDatabase(strFileName, True, False, ";PWD=")
+        ' The second argument False opens the file shared, so TransferDatabase below can open it too.
+        dbs = UpgradeSupport.AccessApplication_definst.DBEngine.Workspaces(0).OpenDatabase(strFileName, False, False, ";PWD=")
         conts = dbs.Containers("Reports")
 
+        Try
         For Each cont In conts.Documents
             Dim strReportFName As String
             strReportFName = cont.Name
@@ -151,10 +151,12 @@ Partial Friend Class Form1
             showMessage(Now() & " 【" & cont.Name & "】 レポートをインポートしました。")
         Next cont
 
+        Finally
         conts = Nothing
 
         dbs.Close()
         dbs = Nothing
+        End Try
 
         importReport = lngCount
 

@@ -24,6 +24,7 @@ Partial Friend Class Form1
 
 		' ログファイルを開く
         openLog(strReportName)
+        Try
 
         'コントロールのプロパティをダンプする
         UpgradeSupport.AccessApplication_definst.DoCmd.OpenReport(strReportName, Access.AcView.acViewDesign)
@@ -113,7 +114,8 @@ Partial Friend Class Form1
 
         Next
 
-        'レポートオブジェクトを閉じる
+        Finally
+        'レポートオブジェクトを閉じる（途中で例外が起きても、レポートとログファイルを閉じる）
         UpgradeSupport.AccessApplication_definst.DoCmd.Close(Access.AcObjectType.acReport, "original", Access.AcCloseSave.acSaveNo)
         reportDummy = Nothing
         UpgradeSupport.AccessApplication_definst.DoCmd.Close(Access.AcObjectType.acReport, strReportName, Access.AcCloseSave.acSaveNo)
@@ -121,6 +123,7 @@ Partial Friend Class Form1
 
 		' ログファイルを閉じる
 		Call closeLog()
+        End Try
 
 	End Function
 

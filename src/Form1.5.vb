@@ -27,10 +27,10 @@ Partial Friend Class Form1
                 ' The user element is written only when the check box is ticked. It goes after
                 ' page and before svg, and the trimmed text box values are used in both outputs.
                 If 認証チェック.CheckState = CheckState.Checked Then
-                    wrkstr = wrkstr & "<user id=" & WQuort & Trim(txtUserName.Text) & WQuort
-                    wrkstr = wrkstr & " password=" & WQuort & Trim(txtPass.Text) & WQuort
+                    wrkstr = wrkstr & "<user id=" & WQuort & System.Security.SecurityElement.Escape(Trim(txtUserName.Text)) & WQuort
+                    wrkstr = wrkstr & " password=" & WQuort & System.Security.SecurityElement.Escape(Trim(txtPass.Text)) & WQuort
                     wrkstr = wrkstr & " />" + vbNewLine
-                    strJavaDoc = strJavaDoc & "            out.println(" & WQuort & "<user id='" & Trim(txtUserName.Text) & "' password='" & Trim(txtPass.Text) & "' />" & WQuort & ");" & vbNewLine
+                    strJavaDoc = strJavaDoc & "            out.println(" & WQuort & "<user id='" & Replace(System.Security.SecurityElement.Escape(Trim(txtUserName.Text)), "\", "\\") & "' password='" & Replace(System.Security.SecurityElement.Escape(Trim(txtPass.Text)), "\", "\\") & "' />" & WQuort & ");" & vbNewLine
                 End If
                 ' The viewBox is 2970 by 2100 units on a 29.7cm by 21cm sheet, so one unit is 0.1
                 ' mm. A stroke-width of 10 is therefore 1 mm.
@@ -43,10 +43,10 @@ Partial Friend Class Form1
                 strJavaDoc = strJavaDoc & "            out.println(" & WQuort & "<page>" & WQuort & ");" & vbNewLine
 
                 If 認証チェック.CheckState = CheckState.Checked Then
-                    wrkstr = wrkstr & "<user id=" & WQuort & Trim(txtUserName.Text) & WQuort
-                    wrkstr = wrkstr & " password=" & WQuort & Trim(txtPass.Text) & WQuort
+                    wrkstr = wrkstr & "<user id=" & WQuort & System.Security.SecurityElement.Escape(Trim(txtUserName.Text)) & WQuort
+                    wrkstr = wrkstr & " password=" & WQuort & System.Security.SecurityElement.Escape(Trim(txtPass.Text)) & WQuort
                     wrkstr = wrkstr & " />" + vbNewLine
-                    strJavaDoc = strJavaDoc & "            out.println(" & WQuort & "<user id='" & Trim(txtUserName.Text) & "' password='" & Trim(txtPass.Text) & "' />" & WQuort & ");" & vbNewLine
+                    strJavaDoc = strJavaDoc & "            out.println(" & WQuort & "<user id='" & Replace(System.Security.SecurityElement.Escape(Trim(txtUserName.Text)), "\", "\\") & "' password='" & Replace(System.Security.SecurityElement.Escape(Trim(txtPass.Text)), "\", "\\") & "' />" & WQuort & ");" & vbNewLine
                 End If
                 wrkstr = wrkstr & "<svg x=" & WQuort & "0" & WQuort & " y=" & WQuort & "0" & WQuort & " width=" & WQuort & "21cm" & WQuort & " height=" & WQuort & "29.7cm" & WQuort & " viewBox=" & WQuort & "0 0 2100 2970" & WQuort & ">" + vbNewLine
                 strJavaDoc = strJavaDoc & "            out.println(" & WQuort & "<svg x='0' y='0' width='21cm' height='29.7cm' viewBox='0 0 2100 2970'>" & WQuort & ");" & vbNewLine
@@ -102,9 +102,9 @@ Partial Friend Class Form1
         Dim str As String = ""
         Dim svfp As SVFBox = conv.getSVFBox(ctl)
         Dim wrkstr As String
-        wrkstr = "<rect x1=" & WQuort & CShort(TwipToMm(RptLeftMargin + svfp.X1)) & WQuort & " y1=" & WQuort & CShort(TwipToMm(lngTopPoj(ctl.Section) + svfp.Y1)) & WQuort & " x2=" & WQuort & CShort(TwipToMm(RptLeftMargin + svfp.X2)) & WQuort & " y2=" & WQuort & CShort(TwipToMm(lngTopPoj(ctl.Section) + svfp.Y2)) & WQuort & " stroke=" & WQuort & "black" & WQuort & " stroke-width=" & WQuort & "10" & WQuort
+        wrkstr = "<rect x=" & WQuort & CShort(TwipToMm(RptLeftMargin + svfp.X1)) & WQuort & " y=" & WQuort & CShort(TwipToMm(lngTopPoj(ctl.Section) + svfp.Y1)) & WQuort & " width=" & WQuort & CShort(TwipToMm(svfp.X2 - svfp.X1)) & WQuort & " height=" & WQuort & CShort(TwipToMm(svfp.Y2 - svfp.Y1)) & WQuort & " fill=" & WQuort & "none" & WQuort & " stroke=" & WQuort & "black" & WQuort & " stroke-width=" & WQuort & "10" & WQuort
 
-        strJavaDoc = strJavaDoc & "            out.println(" & WQuort & "<rect x1='" & CShort(TwipToMm(RptLeftMargin + svfp.X1)) & "' y1='" & CShort(TwipToMm(lngTopPoj(ctl.Section) + svfp.Y1)) & "' x2='" & CShort(TwipToMm(RptLeftMargin + svfp.X2)) & "' y2='" & CShort(TwipToMm(lngTopPoj(ctl.Section) + svfp.Y2)) & "' stroke='black' stroke-width='10'"
+        strJavaDoc = strJavaDoc & "            out.println(" & WQuort & "<rect x='" & CShort(TwipToMm(RptLeftMargin + svfp.X1)) & "' y='" & CShort(TwipToMm(lngTopPoj(ctl.Section) + svfp.Y1)) & "' width='" & CShort(TwipToMm(svfp.X2 - svfp.X1)) & "' height='" & CShort(TwipToMm(svfp.Y2 - svfp.Y1)) & "' fill='none' stroke='black' stroke-width='10'"
         Select Case svfp.LineType
             Case 0
             Case 3

@@ -88,7 +88,7 @@ Partial Friend Class Form1
 		End Select
 
 
-		sub1 = sub1 & ">" & ctl.Caption & "</text>" & vbCrLf
+		sub1 = sub1 & ">" & System.Security.SecurityElement.Escape(ctl.Caption) & "</text>" & vbCrLf
 
 		' Attributes use single quotes because the whole element sits inside a double-quoted Java
 		' string literal.
@@ -123,7 +123,7 @@ Partial Friend Class Form1
 
 		End Select
 
-		strJavaDoc = strJavaDoc & ">" & ctl.Caption & "</text>" & WQuort & ");" & vbCrLf
+		strJavaDoc = strJavaDoc & ">" & Replace(System.Security.SecurityElement.Escape(ctl.Caption), "\", "\\") & "</text>" & WQuort & ");" & vbCrLf
 
 
 		If ctl.Section = enumSection.Detail Then
@@ -174,7 +174,7 @@ Partial Friend Class Form1
 
 					' Copies get the row index appended to the caption, so "Name" becomes "Name1",
 					' "Name2" and so on.
-					sub1 = sub1 & ">" & ctl.Caption & i & "</text>" & vbCrLf
+					sub1 = sub1 & ">" & System.Security.SecurityElement.Escape(ctl.Caption) & i & "</text>" & vbCrLf
 
 					strJavaDoc = strJavaDoc & "            out.println(" & WQuort & "<text x='" & lngLeft & "'" & " y='" & lngTop & "'"
 					strJavaDoc = strJavaDoc & " font-size='" & CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Height)))) & "'"
@@ -206,7 +206,7 @@ Partial Friend Class Form1
 
 					End Select
 
-					strJavaDoc = strJavaDoc & ">" & ctl.Caption & i & "</text>" & WQuort & ");" & vbCrLf
+					strJavaDoc = strJavaDoc & ">" & Replace(System.Security.SecurityElement.Escape(ctl.Caption), "\", "\\") & i & "</text>" & WQuort & ");" & vbCrLf
 
 				Next
 			End If

@@ -61,7 +61,7 @@ Partial Friend Class Form1
 				innerText = innerText & " textLength=" & WQuort & CShort(mdConverter.TwipToMm((ctl.Width))) & WQuort
 				innerText = innerText & " lengthAdjust=" & WQuort & "spacingAndGlyphs" & WQuort
 		End Select
-		innerText = innerText & ">" & ctl.Caption & "</text>" & vbNewLine
+		innerText = innerText & ">" & System.Security.SecurityElement.Escape(ctl.Caption) & "</text>" & vbNewLine
 
 		'出力
 		'名称<text x='1' y='1' font-size='10' font-weight="normal" text-anchor='middle'>課題名</text>
@@ -89,7 +89,7 @@ Partial Friend Class Form1
 		End Select
 		' The whole element sits inside one Java string literal, so attributes here use single
 		' quotes rather than WQuort.
-		strJavaDoc = strJavaDoc & ">" & ctl.Caption & "</text>" & WQuort & ");" & vbNewLine
+		strJavaDoc = strJavaDoc & ">" & Replace(System.Security.SecurityElement.Escape(ctl.Caption), "\", "\\") & "</text>" & WQuort & ");" & vbNewLine
 
 		'=================================================================================================
 		'呼び出し元の繰り返し指定がある場合 
@@ -128,7 +128,7 @@ Partial Friend Class Form1
 					End Select
 					' Copies get the index appended to the caption, so copy 1 reads Caption &
 					' "1" while the first one has no suffix.
-					innerText = innerText & ">" & ctl.Caption & i & "</text>" & vbNewLine
+					innerText = innerText & ">" & System.Security.SecurityElement.Escape(ctl.Caption) & i & "</text>" & vbNewLine
 
 					'出力
 					'名称<text x='1' y='1' font-size='10' font-weight="normal" text-anchor='middle'>課題名</text>
@@ -151,7 +151,7 @@ Partial Friend Class Form1
 							strJavaDoc = strJavaDoc & " lengthAdjust='spacingAndGlyphs'"
 
 					End Select
-					strJavaDoc = strJavaDoc & ">" & ctl.Caption & i & "</text>" & WQuort & ");" & vbNewLine
+					strJavaDoc = strJavaDoc & ">" & Replace(System.Security.SecurityElement.Escape(ctl.Caption), "\", "\\") & i & "</text>" & WQuort & ");" & vbNewLine
 				Next i
 			End If
 		End If

@@ -27,10 +27,10 @@ Partial Friend Class Form1
 		' The SVG text and the Java statement are built side by side. Every attribute added to res
 		' must also be added to strJavaDoc so both outputs match. Each coordinate goes through
 		' CShort, so a value outside the Short range throws OverflowException.
-		res = ("<rect x1=" & WQuort & CShort(mdConverter.TwipToMm(RptLeftMargin + svfl.X1)) & WQuort & " y1=" & WQuort & CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + svfl.Y1)) & WQuort & " x2=" & WQuort & CShort(mdConverter.TwipToMm(RptLeftMargin + svfl.X2)) & WQuort & " y2=" & WQuort & CShort(mdConverter.TwipToMm((lngTopPoj(ctl.Section) + svfl.Y2))) & WQuort & " stroke=" & WQuort & "black" & WQuort & " stroke-width=" & WQuort & "10" & WQuort)
+		res = ("<rect x=" & WQuort & CShort(mdConverter.TwipToMm(RptLeftMargin + svfl.X1)) & WQuort & " y=" & WQuort & CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + svfl.Y1)) & WQuort & " width=" & WQuort & CShort(mdConverter.TwipToMm(svfl.X2 - svfl.X1)) & WQuort & " height=" & WQuort & CShort(mdConverter.TwipToMm(svfl.Y2 - svfl.Y1)) & WQuort & " fill=" & WQuort & "none" & WQuort & " stroke=" & WQuort & "black" & WQuort & " stroke-width=" & WQuort & "10" & WQuort)
 		' The Java version uses single quotes because the markup sits inside the WQuort-delimited
 		' println string.
-		strJavaDoc = (strJavaDoc & "            out.println(" & WQuort & "<rect x1='" & CShort(mdConverter.TwipToMm(RptLeftMargin + svfl.X1)) & "' y1='" & CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + svfl.Y1)) & "' x2='" & CShort(mdConverter.TwipToMm(RptLeftMargin + svfl.X2)) & "' y2='" & CShort(mdConverter.TwipToMm((lngTopPoj(ctl.Section) + svfl.Y2))) & "' stroke='black' stroke-width='10'")
+		strJavaDoc = (strJavaDoc & "            out.println(" & WQuort & "<rect x='" & CShort(mdConverter.TwipToMm(RptLeftMargin + svfl.X1)) & "' y='" & CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + svfl.Y1)) & "' width='" & CShort(mdConverter.TwipToMm(svfl.X2 - svfl.X1)) & "' height='" & CShort(mdConverter.TwipToMm(svfl.Y2 - svfl.Y1)) & "' fill='none' stroke='black' stroke-width='10'")
 		' Line types 0 and 5, and any unlisted value, get no dash array and draw solid.
 		Select Case svfl.LineType
 			Case 0 'transparent
@@ -63,8 +63,8 @@ Partial Friend Class Form1
 					
 					' Each copy is shifted down by sectionHeightList(0) * i twips. For example,
 					' with a detail height of 300, copy i = 2 sits 600 twips below the first line.
-					res = (res & "<rect x1=" & WQuort & CShort(mdConverter.TwipToMm(RptLeftMargin + svfl.X1)) & WQuort & " y1=" & WQuort & CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + svfl.Y1 + sectionHeightList(0) * i)) & WQuort & " x2=" & WQuort & CShort(mdConverter.TwipToMm(RptLeftMargin + svfl.X2)) & WQuort & " y2=" & WQuort & CShort(mdConverter.TwipToMm((lngTopPoj(ctl.Section) + svfl.Y2 + sectionHeightList(0) * i))) & WQuort & " stroke=" & WQuort & "black" & WQuort & " stroke-width=" & WQuort & "10" & WQuort)
-					strJavaDoc = (strJavaDoc & "            out.println(" & WQuort & "<rect x1='" & CShort(mdConverter.TwipToMm(RptLeftMargin + svfl.X1)) & "' y1='" & CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + svfl.Y1 + sectionHeightList(0) * i)) & "' x2='" & CShort(mdConverter.TwipToMm(RptLeftMargin + svfl.X2)) & "' y2='" & CShort(mdConverter.TwipToMm((lngTopPoj(ctl.Section) + svfl.Y2 + sectionHeightList(0) * i))) & "' stroke='black' stroke-width='10'")
+					res = (res & "<rect x=" & WQuort & CShort(mdConverter.TwipToMm(RptLeftMargin + svfl.X1)) & WQuort & " y=" & WQuort & CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + svfl.Y1 + sectionHeightList(0) * i)) & WQuort & " width=" & WQuort & CShort(mdConverter.TwipToMm(svfl.X2 - svfl.X1)) & WQuort & " height=" & WQuort & CShort(mdConverter.TwipToMm(svfl.Y2 - svfl.Y1)) & WQuort & " fill=" & WQuort & "none" & WQuort & " stroke=" & WQuort & "black" & WQuort & " stroke-width=" & WQuort & "10" & WQuort)
+					strJavaDoc = (strJavaDoc & "            out.println(" & WQuort & "<rect x='" & CShort(mdConverter.TwipToMm(RptLeftMargin + svfl.X1)) & "' y='" & CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + svfl.Y1 + sectionHeightList(0) * i)) & "' width='" & CShort(mdConverter.TwipToMm(svfl.X2 - svfl.X1)) & "' height='" & CShort(mdConverter.TwipToMm(svfl.Y2 - svfl.Y1)) & "' fill='none' stroke='black' stroke-width='10'")
 					
 					' This must stay in step with the first Select Case.
 					Select Case svfl.LineType

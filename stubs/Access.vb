@@ -416,19 +416,23 @@ Namespace DAO
 
     Public Class Workspace
         ''' <summary>
-        ''' Reads the database file. Options, ReadOnly and Connect (exclusive use, read-only, the
-        ''' password) have no meaning for the plain file.
+        ''' Reads the database file and holds it open until Close. Options True (exclusive use)
+        ''' shares it with no other open meanwhile; ReadOnly and Connect (the password) have no
+        ''' meaning for the plain file.
         ''' </summary>
         Public Function OpenDatabase(ByVal Name As String, Optional ByVal Options As Object = Nothing, Optional ByVal [ReadOnly] As Object = Nothing, Optional ByVal Connect As Object = Nothing) As Database
-            Return New Database(XDocument.Load(Name))
+            Dim file As New IO.FileStream(Name, IO.FileMode.Open, IO.FileAccess.Read, If(CBool(Options), IO.FileShare.None, IO.FileShare.ReadWrite))
+            Return New Database(XDocument.Load(file), file)
         End Function
     End Class
 
     Public Class Database
         Private doc As XDocument
+        Private ReadOnly file As IO.Stream
 
-        Friend Sub New(ByVal doc As XDocument)
+        Friend Sub New(ByVal doc As XDocument, ByVal file As IO.Stream)
             Me.doc = doc
+            Me.file = file
         End Sub
 
         ''' <summary>
@@ -446,6 +450,7 @@ Namespace DAO
 
         Public Sub Close()
             doc = Nothing
+            file.Dispose()
         End Sub
     End Class
 

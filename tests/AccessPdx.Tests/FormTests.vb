@@ -9,7 +9,7 @@ Public Class FormTests
     Friend Const Printer As String = "<Printer PaperSize=""9"" Orientation=""1"" TopMargin=""1440"" BottomMargin=""1440"" LeftMargin=""720""/>"
     Friend Const Sections As String = "<Section Index=""0"" Height=""1000""/><Section Index=""3"" Height=""500""/><Section Index=""4"" Height=""500""/>"
     Friend Const Controls As String =
-        "<Label Name=""見出し"" Caption=""請求書"" Section=""3"" Left=""200"" Top=""100"" Width=""2880"" Height=""400"" FontName=""ＭＳ ゴシック"" FontSize=""12"" TextAlign=""2""/>" &
+        "<Label Name=""見出し"" Caption=""請求書 R&amp;D"" Section=""3"" Left=""200"" Top=""100"" Width=""2880"" Height=""400"" FontName=""ＭＳ ゴシック"" FontSize=""12"" TextAlign=""2""/>" &
         "<TextBox Name=""品名"" Section=""0"" Left=""200"" Top=""100"" Width=""2880"" Height=""300"" BorderStyle=""1"" FontName=""ＭＳ 明朝"" FontSize=""10""/>" &
         "<Line Name=""罫線"" Section=""3"" Left=""0"" Top=""450"" Width=""10000"" Height=""0"" BorderStyle=""2""/>" &
         "<Rectangle Name=""枠"" Section=""4"" Left=""0"" Top=""0"" Width=""1000"" Height=""400"" BorderStyle=""1""/>" &
@@ -55,16 +55,21 @@ Public Class FormTests
         Dim texts = svg.Elements("text").ToList()
 
         Assert.Equal("portrait", XDocument.Parse(pxd).Root.@orientation)
-        Assert.Equal("請求書", texts(0).Value)
+        Assert.Equal("請求書 R&D", texts(0).Value)
         ' 詳細セクションのテキストボックスは 12 行分繰り返す（A4 縦）
         Assert.Equal(12, texts.Where(Function(t) t.Value = "品名").Count())
         Assert.Equal(12, svg.Elements("rect").Count() - 1)
+        ' 枠線は位置と大きさを持つ：テキストボックス 12 行分と矩形
+        Assert.Equal(12, svg.Elements("rect").Where(Function(r) r.@x = "162" AndAlso r.@width = "508" AndAlso r.@height = "53" AndAlso r.@fill = "none").Count())
+        Assert.Equal("127,176,71", String.Join(",", svg.Elements("rect").Last().@x, svg.Elements("rect").Last().@width, svg.Elements("rect").Last().@height))
         Assert.Equal("30,30", svg.Element("line").@<stroke-dasharray>)
         Assert.Contains(messages, Function(m) m.EndsWith("【請求書】 次のコントロールが変換できません。［印刷］"))
         Assert.Contains(messages, Function(m) m.EndsWith("【請求書】 レポートを削除しました。"))
 
         Dim java = File.ReadAllText(db.Output("請求書", "java"), Text.Encoding.GetEncoding("Shift_JIS"))
-        Assert.Contains(">請求書</text>", java)
+        Assert.Contains(">請求書 R&amp;D</text>", java)
+        Assert.Contains("<rect x='127' y='", java)
+        Assert.Contains("' width='176' height='71' fill='none' stroke='black'", java)
         Assert.Equal(12, (java.Length - java.Replace("request.getParameter(""品名"")", "").Length) \ "request.getParameter(""品名"")".Length)
         Assert.EndsWith("out.println(""</pxd>"");" & vbCrLf & "    }" & vbCrLf & "}", java)
     End Sub
