@@ -380,7 +380,7 @@ Friend Class Converter
     Dim blnValue As Boolean = False
     ' Entry 0 of the list is never compared. A match at i returns i - 1, so a match at entry 1 and
     ' no match both return 0.
-    For i = 1 + 0 To 15
+    For i = 1 To 15
       If StrComp(fontSettingNameList(i), strFontName) = 0 Then
         blnValue = True
         Exit For
@@ -402,7 +402,7 @@ Friend Class Converter
     Dim blnValue As Boolean = False
     ' Same lookup as getFontNum, but against the half-width font list. A match at entry 1 and no
     ' match both give 0.
-    For i = 1 + 0 To 15
+    For i = 1 To 15
       If StrComp(fontSettingHanNameList(i), strFontName) = 0 Then
         blnValue = True
         Exit For

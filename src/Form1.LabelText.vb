@@ -48,7 +48,7 @@ Partial Friend Class Form1
 
 		sub1 = "<text x=" & WQuort & CStr(lngLeft) & WQuort
 
-		sub1 = sub1 & " y=" & WQuort & CStr(CStr(lngTop)) & WQuort
+		sub1 = sub1 & " y=" & WQuort & CStr(lngTop) & WQuort
 
 		sub1 = sub1 & " font-size=" & WQuort & CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Height)))) & WQuort
 
@@ -140,7 +140,7 @@ Partial Friend Class Form1
 
 					sub1 = sub1 & "<text x=" & WQuort & CStr(lngLeft) & WQuort
 
-					sub1 = sub1 & " y=" & WQuort & CStr(CStr(lngTop)) & WQuort
+					sub1 = sub1 & " y=" & WQuort & CStr(lngTop) & WQuort
 
 					sub1 = sub1 & " font-size=" & WQuort & CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Height)))) & WQuort
 

@@ -9,7 +9,6 @@ Partial Friend Class Form1
 	'Access.LabelからSVFTextへ変換します．
 	Private Function convertLabel2SVFText2(ByRef ctl As Access.Control) As String
 		Dim obj As New Converter
-		Dim retstr As String = ""
 		Dim i, L, T As Integer
 		Dim innerText As String = ""
 		Dim SVFName As SVFText
@@ -156,9 +155,8 @@ Partial Friend Class Form1
 			End If
 		End If
 		SVFName = Nothing
-		retstr = innerText
 		' Only the SVG text is returned, and the Java lines build up in strJavaDoc across
 		' calls.
-		convertLabel2SVFText2 = retstr
+		convertLabel2SVFText2 = innerText
 	End Function
 End Class

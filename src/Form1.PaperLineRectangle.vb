@@ -8,8 +8,6 @@ Partial Friend Class Form1
     ''' </summary>
     Private Function convertReport2SVFPaper(ByRef rpt As Access.Report) As String
         Dim conv As Converter = New Converter
-        Dim str As String = ""
-        Dim ii As Int32
         Dim svfp As SVFPaper = conv.getSVFPaper(rpt)
         ' The line and box converters build their attributes with WQuort, which this function sets
         ' to a double quote.
@@ -53,7 +51,6 @@ Partial Friend Class Form1
         End Select
         svfp = Nothing
         convertReport2SVFPaper = wrkstr
-        Exit Function
     End Function
     ''' <summary>
     ''' X is offset by RptLeftMargin and Y by the lngTopPoj value for the control's section. CShort
@@ -61,7 +58,6 @@ Partial Friend Class Form1
     ''' </summary>
     Private Function convertLine2SVFLine(ByRef ctl As Access.Control) As String
         Dim conv As Converter = New Converter
-        Dim str As String = ""
         Dim svfp As SVFLine = conv.getSVFLine(ctl)
         Dim wrkstr As String
         wrkstr = "<line x1=" & WQuort & CShort(TwipToMm(RptLeftMargin + svfp.X1)) & WQuort & " y1=" & WQuort & CShort(TwipToMm(lngTopPoj(ctl.Section) + svfp.Y1)) & WQuort & " x2=" & WQuort & CShort(TwipToMm(RptLeftMargin + svfp.X2)) & WQuort & " y2=" & WQuort & CShort(TwipToMm(lngTopPoj(ctl.Section) + svfp.Y2)) & WQuort & " stroke=" & WQuort & "black" & WQuort & " stroke-width=" & WQuort & "10" & WQuort
@@ -91,7 +87,6 @@ Partial Friend Class Form1
         strJavaDoc = strJavaDoc & " />" & WQuort & ");" & vbNewLine
         svfp = Nothing
         convertLine2SVFLine = wrkstr
-        Exit Function
     End Function
     ''' <summary>
     ''' Uses the same coordinate offsets, stroke and LineType mapping as convertLine2SVFLine, so a
@@ -99,7 +94,6 @@ Partial Friend Class Form1
     ''' </summary>
     Private Function convertRectangle2SVFBox(ByRef ctl As Access.Control) As String
         Dim conv As Converter = New Converter
-        Dim str As String = ""
         Dim svfp As SVFBox = conv.getSVFBox(ctl)
         Dim wrkstr As String
         wrkstr = "<rect x=" & WQuort & CShort(TwipToMm(RptLeftMargin + svfp.X1)) & WQuort & " y=" & WQuort & CShort(TwipToMm(lngTopPoj(ctl.Section) + svfp.Y1)) & WQuort & " width=" & WQuort & CShort(TwipToMm(svfp.X2 - svfp.X1)) & WQuort & " height=" & WQuort & CShort(TwipToMm(svfp.Y2 - svfp.Y1)) & WQuort & " fill=" & WQuort & "none" & WQuort & " stroke=" & WQuort & "black" & WQuort & " stroke-width=" & WQuort & "10" & WQuort
@@ -125,7 +119,6 @@ Partial Friend Class Form1
         strJavaDoc = strJavaDoc & " />" & WQuort & ");" & vbNewLine
         svfp = Nothing
         convertRectangle2SVFBox = wrkstr
-        Exit Function
     End Function
 
 End Class

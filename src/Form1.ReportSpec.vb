@@ -153,10 +153,9 @@ Partial Friend Class Form1
     '           : col6 プロパティー値
     '-------------------------------------------------------------------------------
     Private Function writeLog(ByRef fn As Short, ByRef col1 As String, ByRef col2 As String, ByRef col3 As String, ByRef col4 As String, ByRef col5 As String, ByRef col6 As String) As Integer
-        Dim nFileNo As Short : nFileNo = fn
         ' Six columns are written: time, report, control type, control name, property name and
         ' property value.
-        PrintLine(nFileNo, csvString(col1) & "," & csvString(col2) & "," & csvString(col3) & "," & csvString(col4) & "," & csvString(col5) & "," & csvString(col6))
+        PrintLine(fn, csvString(col1) & "," & csvString(col2) & "," & csvString(col3) & "," & csvString(col4) & "," & csvString(col5) & "," & csvString(col6))
     End Function
 
     Private Function csvString(ByRef str_Renamed As String) As String

@@ -24,11 +24,8 @@ Partial Friend Class Form1
     ' 2005/12/26 書き換え 。
     Private Function convertReport(ByRef strReportName As String) As Integer
 
-        Dim strSVFDoc As String
         Dim ctl As Access.Control
         Dim rpt As Access.Report
-
-        Dim lngNull As Integer
 
         PublicVariables.WQuort = Chr(34)
 
@@ -45,9 +42,7 @@ Partial Friend Class Form1
         strSVFFN = getWorkFolderName() & strReportName & ".java"
 
         'JAVAファイル先頭
-        Dim strENull As String
-        strENull = ""
-        strJavaDoc = gFJavaHed(strENull)
+        strJavaDoc = gFJavaHed()
 
         'PXDファイル先頭
         strPxdDoc = "<?xml version=" & WQuort & "1.0" & WQuort & " encoding=" & WQuort & "Shift_JIS" & WQuort & " ?>"
@@ -119,10 +114,10 @@ Partial Friend Class Form1
         objfile1 = New dllBynary.ClsBynaryClass
 
         If ChkPXD.CheckState = System.Windows.Forms.CheckState.Checked Then
-            lngNull = objfile1.PutBynary(strFN, strPxdDoc, 1)
+            objfile1.PutBynary(strFN, strPxdDoc, 1)
         End If
         If ChkJAVA.CheckState = System.Windows.Forms.CheckState.Checked Then
-            lngNull = objfile1.PutBynary(strSVFFN, strJavaDoc, 1)
+            objfile1.PutBynary(strSVFFN, strJavaDoc, 1)
         End If
 
         objfile1 = Nothing
@@ -169,7 +164,7 @@ Partial Friend Class Form1
 
     Private Function showMessage(ByRef strMessage As String) As Integer
         ' DoEvents repaints the list after each message, so progress shows during long runs.
-        lstMessage.Items.Add((strMessage))
+        lstMessage.Items.Add(strMessage)
         '１つのレポートを変換するごとにDoEvents関数を呼び出し
         System.Windows.Forms.Application.DoEvents()
     End Function
@@ -186,7 +181,7 @@ Partial Friend Class Form1
         ' The node name is "C" plus an index, so "C12" writes colorPaletteList(12). The value is
         ' decimal "r,g,b". RGB puts red in the low byte, so "255,0,0" gives 255.
         j = CShort(Replace(nodeName, "C", Nothing))
-        Dim strRGB As Object
+        Dim strRGB() As String
         strRGB = Split(nodeValue, ",")
 
         r = strRGB(0)
@@ -280,7 +275,7 @@ Partial Friend Class Form1
         ' neither case, so it returns 0.
         Select Case secNo Mod 2
             Case 1
-                For i = 1 To CShort(secNo) Step 2
+                For i = 1 To secNo Step 2
                     TotalHeight = TotalHeight + sectionHeightList(i)
                 Next
             Case 0

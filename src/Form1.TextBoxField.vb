@@ -5,7 +5,6 @@ Partial Friend Class Form1
     ''' </summary>
     Private Function convertTextBox2SVFField(ByRef ctl As Access.Control) As String
         Dim converter As AccessPdx.Converter = New AccessPdx.Converter()
-        Dim strReturn As String = ""
         WQuort = """"
         Dim lngDetailCount As Integer
         Dim lngLeft As Integer
@@ -121,8 +120,7 @@ Partial Friend Class Form1
         End If
 
         SVFField = Nothing
-        strReturn = myTextBox
-        Return strReturn
+        Return myTextBox
     End Function
 
     ''' <summary>
