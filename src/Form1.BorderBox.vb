@@ -54,7 +54,7 @@ Partial Friend Class Form1
     
 		
 		' Section 0 is the Access detail section, the only one repeated.
-		If ctl.Section = 0 Then
+		If ctl.Section = enumSection.Detail Then
 			
 			If llngDetailSectionRepeatCount > 1 Then
 				
@@ -63,8 +63,8 @@ Partial Friend Class Form1
 					
 					' Each copy is shifted down by sectionHeightList(0) * i twips. For example,
 					' with a detail height of 300, copy i = 2 sits 600 twips below the first line.
-					res = (res & "<rect x=" & WQuort & CShort(mdConverter.TwipToMm(RptLeftMargin + svfl.X1)) & WQuort & " y=" & WQuort & CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + svfl.Y1 + sectionHeightList(0) * i)) & WQuort & " width=" & WQuort & CShort(mdConverter.TwipToMm(svfl.X2 - svfl.X1)) & WQuort & " height=" & WQuort & CShort(mdConverter.TwipToMm(svfl.Y2 - svfl.Y1)) & WQuort & " fill=" & WQuort & "none" & WQuort & " stroke=" & WQuort & "black" & WQuort & " stroke-width=" & WQuort & "10" & WQuort)
-					strJavaDoc = (strJavaDoc & "            out.println(" & WQuort & "<rect x='" & CShort(mdConverter.TwipToMm(RptLeftMargin + svfl.X1)) & "' y='" & CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + svfl.Y1 + sectionHeightList(0) * i)) & "' width='" & CShort(mdConverter.TwipToMm(svfl.X2 - svfl.X1)) & "' height='" & CShort(mdConverter.TwipToMm(svfl.Y2 - svfl.Y1)) & "' fill='none' stroke='black' stroke-width='10'")
+					res = (res & "<rect x=" & WQuort & CShort(mdConverter.TwipToMm(RptLeftMargin + svfl.X1)) & WQuort & " y=" & WQuort & CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + svfl.Y1 + sectionHeightList(enumSection.Detail) * i)) & WQuort & " width=" & WQuort & CShort(mdConverter.TwipToMm(svfl.X2 - svfl.X1)) & WQuort & " height=" & WQuort & CShort(mdConverter.TwipToMm(svfl.Y2 - svfl.Y1)) & WQuort & " fill=" & WQuort & "none" & WQuort & " stroke=" & WQuort & "black" & WQuort & " stroke-width=" & WQuort & "10" & WQuort)
+					strJavaDoc = (strJavaDoc & "            out.println(" & WQuort & "<rect x='" & CShort(mdConverter.TwipToMm(RptLeftMargin + svfl.X1)) & "' y='" & CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + svfl.Y1 + sectionHeightList(enumSection.Detail) * i)) & "' width='" & CShort(mdConverter.TwipToMm(svfl.X2 - svfl.X1)) & "' height='" & CShort(mdConverter.TwipToMm(svfl.Y2 - svfl.Y1)) & "' fill='none' stroke='black' stroke-width='10'")
 					
 					' This must stay in step with the first Select Case.
 					Select Case svfl.LineType

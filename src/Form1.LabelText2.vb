@@ -14,7 +14,7 @@ Partial Friend Class Form1
 		Dim SVFName As SVFText
 
 		SVFName = obj.getSVFText(ctl)
-		If Opt(0).Checked = True Then
+		If Opt(enumFormat.SVF).Checked = True Then
 		Else
 		End If
 
@@ -92,14 +92,14 @@ Partial Friend Class Form1
 
 		'=================================================================================================
 		'呼び出し元の繰り返し指定がある場合 
-		If ctl.Section = 0 Then
+		If ctl.Section = enumSection.Detail Then
 			'Section 0のDetailのみフィールドの繰り返し対応
 			If llngDetailSectionRepeatCount > 1 Then
 				' The first copy was already written above, so a count of 3 adds only copies 1
 				' and 2.
 				For i = 1 To llngDetailSectionRepeatCount - 1
 					'繰り返し
-					T = CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + ctl.Top + sectionHeightList(0) * i))
+					T = CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + ctl.Top + sectionHeightList(enumSection.Detail) * i))
 					'名称<text x='1' y='1' font-size='10' font-weight="normal" text-anchor='middle'>課題名</text>
 					innerText = innerText & "<text x=" & WQuort & L & WQuort
 					innerText = innerText & " y=" & WQuort & T & WQuort

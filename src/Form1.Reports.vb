@@ -30,7 +30,7 @@ Partial Friend Class Form1
         PublicVariables.WQuort = Chr(34)
 
         resetSvfObjectNo()
-        objAccess.DoCmd.OpenReport(strReportName, 1)
+        objAccess.DoCmd.OpenReport(strReportName, Access.AcView.acViewDesign)
         ' Pending window messages are processed before the open report is looked up by name.
         System.Windows.Forms.Application.DoEvents()
         rpt = objAccess.Reports.Item(strReportName)
@@ -245,13 +245,13 @@ Partial Friend Class Form1
                 ' Section 1 asks for getTotalHeight(-1), which is 0, so it starts at the top.
                 ' Section 3 starts below section 1.
                 getY = getTotalHeight(secNo - 2)
-            Case 0
+            Case enumSection.Detail
                 '            DetailSectionの場合は、足し算を繰り返し行う
-                getY = getTotalHeight(23) + sectionHeightList(0) * (lngDetailCount - 1)
+                getY = getTotalHeight(23) + sectionHeightList(enumSection.Detail) * (lngDetailCount - 1)
             Case 2, 4, 6, 8, 10, 12, 14, 16, 18, 20, 22, 24
                 ' Even sections always sit below the full repeat count of detail rows, not below
                 ' lngDetailCount rows.
-                tmpY = getTotalHeight(23) + sectionHeightList(0) * (getDetailSectionRepeatCount())
+                tmpY = getTotalHeight(23) + sectionHeightList(enumSection.Detail) * (getDetailSectionRepeatCount())
                 ' Section 24 sums nothing and sits directly under the detail area. Each lower even
                 ' number sits below all higher ones.
                 getY = tmpY + getTotalHeight(secNo + 2)
@@ -311,19 +311,19 @@ Partial Friend Class Form1
 
         RptLeftMargin = objPrinter.LeftMargin
         '1.0.4.0 DCM-0019
-        If sectionHeightList(0) = 0 Then
+        If sectionHeightList(enumSection.Detail) = 0 Then
             llngDetailSectionRepeatCount = 0
         Else
             '2005/11/09
             ' 詳細セクション繰り返し回数を求める (llngDetailSectionRepeatCOunt)
-            llngDetailSectionRepeatCount = Int((newPaperHeight - objPrinter.TopMargin - objPrinter.BottomMargin - getTotalHeight(23) - getTotalHeight(2)) / sectionHeightList(0))
+            llngDetailSectionRepeatCount = Int((newPaperHeight - objPrinter.TopMargin - objPrinter.BottomMargin - getTotalHeight(23) - getTotalHeight(2)) / sectionHeightList(enumSection.Detail))
         End If
         ' 目盛り (lngTopPoj(1), lngTopPoj(4)) 系の定数の値をCM単位で求める
         lngTopPoj(1) = RptTopMargin
         ' Only sections 1 and 3 are stacked above the detail here, although the row count above
         ' subtracts all odd sections up to 23.
         lngTopPoj(3) = RptTopMargin + sectionHeightList(1)
-        lngTopPoj(0) = RptTopMargin + sectionHeightList(1) + sectionHeightList(3)
+        lngTopPoj(enumSection.Detail) = RptTopMargin + sectionHeightList(1) + sectionHeightList(3)
 
         ' 詳細系 の定数の値をCM単位で求める
         lngSyousaiHi = newPaperHeight - objPrinter.TopMargin - objPrinter.BottomMargin - getTotalHeight(23) - getTotalHeight(2)

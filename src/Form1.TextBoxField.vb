@@ -68,13 +68,13 @@ Partial Friend Class Form1
         strJavaDoc = strJavaDoc & ">" & WQuort & " + " & javaEscapedParameter(ctl.Name) & " + " & WQuort & "</text>" & WQuort & ");" & vbCrLf
 
         ' Only detail-section controls repeat. A repeat count of 1 or less gives a single copy.
-        If ctl.Section = 0 Then 'detail
+        If ctl.Section = enumSection.Detail Then
             If llngDetailSectionRepeatCount > 1 Then
                 For lngDetailCount = 1 To llngDetailSectionRepeatCount - 1
                     ' Each extra detail row moves down by one detail-section height times its
                     ' index, so the first repeat is one section height below the original. Left,
                     ' size and font stay the same.
-                    lngTop = CShort(mdConverter.TwipToMm(CDbl(lngTopPoj(ctl.Section) + ctl.Top + sectionHeightList(0) * lngDetailCount)))
+                    lngTop = CShort(mdConverter.TwipToMm(CDbl(lngTopPoj(ctl.Section) + ctl.Top + sectionHeightList(enumSection.Detail) * lngDetailCount)))
                     myTextBox = myTextBox & "<text x=" & WQuort & lngLeft & WQuort
                     myTextBox = myTextBox & " y=" & WQuort & lngTop & WQuort
                     myTextBox = myTextBox & " font-size=" & WQuort & CShort(mdConverter.TwipToMm(ctl.Height)) & WQuort
