@@ -334,9 +334,9 @@ Friend Class Converter
     ' The text runs vertically when Vertical is set, or when the control is taller than it is wide
     ' and also taller than 1.5 lines. At 10 pt, one line is 200 twips, so the height must exceed
     ' 300.
-    Dim ich As Boolean = intHeight > intWidth
-    Dim iff As Boolean = intHeight > (intFontSize / 72 * 1440) * 1.5
-    Select Case blnVertical Or (ich And iff)
+    Dim blnTallerThanWide As Boolean = intHeight > intWidth
+    Dim blnTallerThanLines As Boolean = intHeight > (intFontSize / 72 * 1440) * 1.5
+    Select Case blnVertical Or (blnTallerThanWide And blnTallerThanLines)
       Case False
         getDirection = 0
       Case True

@@ -8,7 +8,7 @@ Partial Friend Class Form1
 	'' Возвращаемые значения: строка с текстом SVG
 	'' История:
 	''  2009.04.16 - Разработка метода
-	Private Function convertLabel2SVFBox(ByRef ctl As Access.Control, Optional ByVal svfl As SVFBox = Nothing) As String
+	Private Function convertLabel2SVFBox(ByRef ctl As Access.Control, Optional ByVal svfb As SVFBox = Nothing) As String
 		Dim oConv As New Converter
 		convertLabel2SVFBox = ""
 
@@ -22,17 +22,17 @@ Partial Friend Class Form1
 			Exit Function
 		End If
 		
-		If svfl Is Nothing Then svfl = oConv.getSVFBoxFromLabel(ctl)
+		If svfb Is Nothing Then svfb = oConv.getSVFBoxFromLabel(ctl)
 
 		' The SVG text and the Java statement are built side by side. Every attribute added to res
 		' must also be added to strJavaDoc so both outputs match. Each coordinate goes through
 		' CShort, so a value outside the Short range throws OverflowException.
-		res = ("<rect x=" & WQuort & CShort(mdConverter.TwipToMm(RptLeftMargin + svfl.X1)) & WQuort & " y=" & WQuort & CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + svfl.Y1)) & WQuort & " width=" & WQuort & CShort(mdConverter.TwipToMm(svfl.X2 - svfl.X1)) & WQuort & " height=" & WQuort & CShort(mdConverter.TwipToMm(svfl.Y2 - svfl.Y1)) & WQuort & " fill=" & WQuort & "none" & WQuort & " stroke=" & WQuort & "black" & WQuort & " stroke-width=" & WQuort & "10" & WQuort)
+		res = ("<rect x=" & WQuort & CShort(mdConverter.TwipToMm(RptLeftMargin + svfb.X1)) & WQuort & " y=" & WQuort & CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + svfb.Y1)) & WQuort & " width=" & WQuort & CShort(mdConverter.TwipToMm(svfb.X2 - svfb.X1)) & WQuort & " height=" & WQuort & CShort(mdConverter.TwipToMm(svfb.Y2 - svfb.Y1)) & WQuort & " fill=" & WQuort & "none" & WQuort & " stroke=" & WQuort & "black" & WQuort & " stroke-width=" & WQuort & "10" & WQuort)
 		' The Java version uses single quotes because the markup sits inside the WQuort-delimited
 		' println string.
-		strJavaDoc = (strJavaDoc & "            out.println(" & WQuort & "<rect x='" & CShort(mdConverter.TwipToMm(RptLeftMargin + svfl.X1)) & "' y='" & CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + svfl.Y1)) & "' width='" & CShort(mdConverter.TwipToMm(svfl.X2 - svfl.X1)) & "' height='" & CShort(mdConverter.TwipToMm(svfl.Y2 - svfl.Y1)) & "' fill='none' stroke='black' stroke-width='10'")
+		strJavaDoc = (strJavaDoc & "            out.println(" & WQuort & "<rect x='" & CShort(mdConverter.TwipToMm(RptLeftMargin + svfb.X1)) & "' y='" & CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + svfb.Y1)) & "' width='" & CShort(mdConverter.TwipToMm(svfb.X2 - svfb.X1)) & "' height='" & CShort(mdConverter.TwipToMm(svfb.Y2 - svfb.Y1)) & "' fill='none' stroke='black' stroke-width='10'")
 		' Line types 0 and 5, and any unlisted value, get no dash array and draw solid.
-		Select Case svfl.LineType
+		Select Case svfb.LineType
 			Case 0 'transparent
 			Case 3 'dot lines
 				res = (res & " stroke-dasharray=" & WQuort & "30,30" & WQuort)
@@ -63,11 +63,11 @@ Partial Friend Class Form1
 					
 					' Each copy is shifted down by sectionHeightList(0) * i twips. For example,
 					' with a detail height of 300, copy i = 2 sits 600 twips below the first line.
-					res = (res & "<rect x=" & WQuort & CShort(mdConverter.TwipToMm(RptLeftMargin + svfl.X1)) & WQuort & " y=" & WQuort & CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + svfl.Y1 + sectionHeightList(enumSection.Detail) * i)) & WQuort & " width=" & WQuort & CShort(mdConverter.TwipToMm(svfl.X2 - svfl.X1)) & WQuort & " height=" & WQuort & CShort(mdConverter.TwipToMm(svfl.Y2 - svfl.Y1)) & WQuort & " fill=" & WQuort & "none" & WQuort & " stroke=" & WQuort & "black" & WQuort & " stroke-width=" & WQuort & "10" & WQuort)
-					strJavaDoc = (strJavaDoc & "            out.println(" & WQuort & "<rect x='" & CShort(mdConverter.TwipToMm(RptLeftMargin + svfl.X1)) & "' y='" & CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + svfl.Y1 + sectionHeightList(enumSection.Detail) * i)) & "' width='" & CShort(mdConverter.TwipToMm(svfl.X2 - svfl.X1)) & "' height='" & CShort(mdConverter.TwipToMm(svfl.Y2 - svfl.Y1)) & "' fill='none' stroke='black' stroke-width='10'")
+					res = (res & "<rect x=" & WQuort & CShort(mdConverter.TwipToMm(RptLeftMargin + svfb.X1)) & WQuort & " y=" & WQuort & CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + svfb.Y1 + sectionHeightList(enumSection.Detail) * i)) & WQuort & " width=" & WQuort & CShort(mdConverter.TwipToMm(svfb.X2 - svfb.X1)) & WQuort & " height=" & WQuort & CShort(mdConverter.TwipToMm(svfb.Y2 - svfb.Y1)) & WQuort & " fill=" & WQuort & "none" & WQuort & " stroke=" & WQuort & "black" & WQuort & " stroke-width=" & WQuort & "10" & WQuort)
+					strJavaDoc = (strJavaDoc & "            out.println(" & WQuort & "<rect x='" & CShort(mdConverter.TwipToMm(RptLeftMargin + svfb.X1)) & "' y='" & CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + svfb.Y1 + sectionHeightList(enumSection.Detail) * i)) & "' width='" & CShort(mdConverter.TwipToMm(svfb.X2 - svfb.X1)) & "' height='" & CShort(mdConverter.TwipToMm(svfb.Y2 - svfb.Y1)) & "' fill='none' stroke='black' stroke-width='10'")
 					
 					' This must stay in step with the first Select Case.
-					Select Case svfl.LineType
+					Select Case svfb.LineType
 						Case 0 'transparent
 						Case 3 'dot lines
 							res = (res & " stroke-dasharray=" & WQuort & "30,30" & WQuort)
@@ -90,7 +90,7 @@ Partial Friend Class Form1
 			End If
 		End If
 		
-		svfl = Nothing
+		svfb = Nothing
 		
 		convertLabel2SVFBox = res
 	End Function

@@ -18,13 +18,13 @@ Partial Friend Class Form1
 		Dim lngTop As Integer
 
 		'Strings
-		Dim sub1 As String
+		Dim strSvgText As String
 
 		'Objects
 		Dim objText As SVFText
 		Dim ocl As Converter
 
-		sub1 = ""
+		strSvgText = ""
 
 		ocl = New Converter
 
@@ -46,20 +46,20 @@ Partial Friend Class Form1
 
 		lngLeft = CShort(mdConverter.TwipToMm(RptLeftMargin + ctl.Left))
 
-		sub1 = "<text x=" & WQuort & CStr(lngLeft) & WQuort
+		strSvgText = "<text x=" & WQuort & CStr(lngLeft) & WQuort
 
-		sub1 = sub1 & " y=" & WQuort & CStr(lngTop) & WQuort
+		strSvgText = strSvgText & " y=" & WQuort & CStr(lngTop) & WQuort
 
-		sub1 = sub1 & " font-size=" & WQuort & CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Height)))) & WQuort
+		strSvgText = strSvgText & " font-size=" & WQuort & CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Height)))) & WQuort
 
-		sub1 = sub1 & " width=" & WQuort & CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Width)))) & WQuort
+		strSvgText = strSvgText & " width=" & WQuort & CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Width)))) & WQuort
 
-		sub1 = sub1 & " fill=" & WQuort & "black" & WQuort
-		sub1 = sub1 & " stroke=" & WQuort & "none" & WQuort
+		strSvgText = strSvgText & " fill=" & WQuort & "black" & WQuort
+		strSvgText = strSvgText & " stroke=" & WQuort & "none" & WQuort
 
 		' The font name is wrapped in single quotes so a name with spaces stays one font-family
 		' value.
-		sub1 = sub1 & " font-family=" & WQuort & "'" & ctl.FontName & "'" & WQuort
+		strSvgText = strSvgText & " font-family=" & WQuort & "'" & ctl.FontName & "'" & WQuort
 
 		Select Case ctl.TextAlign
 			' Alignments 0 and 1 add no text-anchor, leaving the default start anchor.
@@ -69,11 +69,11 @@ Partial Friend Class Form1
 
 			Case 2 ' 中央
 
-				sub1 = sub1 & " text-anchor=" & WQuort & "middle" & WQuort
+				strSvgText = strSvgText & " text-anchor=" & WQuort & "middle" & WQuort
 
 			Case 3 ' 右寄せ
 
-				sub1 = sub1 & " text-anchor=" & WQuort & "end" & WQuort
+				strSvgText = strSvgText & " text-anchor=" & WQuort & "end" & WQuort
 
 			' Justified text is stretched to the control width.
 			Case 4	'両端
@@ -81,14 +81,14 @@ Partial Friend Class Form1
 				'spacingAndGlyphs
 				'Specifies that an adjustment should be made to each glyph and spacing between glyphs so that the primary text is on a continuous path with the computed text length specified by the textLength attribute.
 
-				sub1 = sub1 & " textLength=" & WQuort &
+				strSvgText = strSvgText & " textLength=" & WQuort &
 						CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Width)))) & WQuort
-				sub1 = sub1 & " lengthAdjust=" & WQuort & "spacingAndGlyphs" & WQuort
+				strSvgText = strSvgText & " lengthAdjust=" & WQuort & "spacingAndGlyphs" & WQuort
 
 		End Select
 
 
-		sub1 = sub1 & ">" & System.Security.SecurityElement.Escape(ctl.Caption) & "</text>" & vbCrLf
+		strSvgText = strSvgText & ">" & System.Security.SecurityElement.Escape(ctl.Caption) & "</text>" & vbCrLf
 
 		' Attributes use single quotes because the whole element sits inside a double-quoted Java
 		' string literal.
@@ -138,18 +138,18 @@ Partial Friend Class Form1
 					' top.
 					lngTop = CShort(mdConverter.TwipToMm(CDbl(lngTopPoj(ctl.Section) + ctl.Top + (sectionHeightList(enumSection.Detail) * i))))
 
-					sub1 = sub1 & "<text x=" & WQuort & CStr(lngLeft) & WQuort
+					strSvgText = strSvgText & "<text x=" & WQuort & CStr(lngLeft) & WQuort
 
-					sub1 = sub1 & " y=" & WQuort & CStr(lngTop) & WQuort
+					strSvgText = strSvgText & " y=" & WQuort & CStr(lngTop) & WQuort
 
-					sub1 = sub1 & " font-size=" & WQuort & CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Height)))) & WQuort
+					strSvgText = strSvgText & " font-size=" & WQuort & CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Height)))) & WQuort
 
-					sub1 = sub1 & " width=" & WQuort & CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Width)))) & WQuort
+					strSvgText = strSvgText & " width=" & WQuort & CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Width)))) & WQuort
 
-					sub1 = sub1 & " fill=" & WQuort & "black" & WQuort
-					sub1 = sub1 & " stroke=" & WQuort & "none" & WQuort
+					strSvgText = strSvgText & " fill=" & WQuort & "black" & WQuort
+					strSvgText = strSvgText & " stroke=" & WQuort & "none" & WQuort
 
-					sub1 = sub1 & " font-family=" & WQuort & "'" & ctl.FontName & "'" & WQuort
+					strSvgText = strSvgText & " font-family=" & WQuort & "'" & ctl.FontName & "'" & WQuort
 
 					Select Case ctl.TextAlign
 
@@ -158,23 +158,23 @@ Partial Friend Class Form1
 						Case 1 ' 左寄せ
 
 						Case 2 ' 中央
-							sub1 = sub1 & " text-anchor=" & WQuort & "middle" & WQuort
+							strSvgText = strSvgText & " text-anchor=" & WQuort & "middle" & WQuort
 
 						Case 3 ' 右寄せ
-							sub1 = sub1 & " text-anchor=" & WQuort & "end" & WQuort
+							strSvgText = strSvgText & " text-anchor=" & WQuort & "end" & WQuort
 
 						Case 4	'両端
 
-							sub1 = sub1 & " textLength=" & WQuort &
+							strSvgText = strSvgText & " textLength=" & WQuort &
 									CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Width)))) & WQuort
 
-							sub1 = sub1 & " lengthAdjust=" & WQuort & "spacingAndGlyphs" & WQuort
+							strSvgText = strSvgText & " lengthAdjust=" & WQuort & "spacingAndGlyphs" & WQuort
 
 					End Select
 
 					' Copies get the row index appended to the caption, so "Name" becomes "Name1",
 					' "Name2" and so on.
-					sub1 = sub1 & ">" & System.Security.SecurityElement.Escape(ctl.Caption) & i & "</text>" & vbCrLf
+					strSvgText = strSvgText & ">" & System.Security.SecurityElement.Escape(ctl.Caption) & i & "</text>" & vbCrLf
 
 					strJavaDoc = strJavaDoc & "            out.println(" & WQuort & "<text x='" & lngLeft & "'" & " y='" & lngTop & "'"
 					strJavaDoc = strJavaDoc & " font-size='" & CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Height)))) & "'"
@@ -214,7 +214,7 @@ Partial Friend Class Form1
 
 		objText = Nothing
 
-		Return sub1
+		Return strSvgText
 
 	End Function
 

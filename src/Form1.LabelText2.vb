@@ -10,10 +10,10 @@ Partial Friend Class Form1
 	Private Function convertLabel2SVFText2(ByRef ctl As Access.Control) As String
 		Dim obj As New Converter
 		Dim i, L, T As Integer
-		Dim innerText As String = ""
-		Dim SVFName As SVFText
+		Dim strSvgText As String = ""
+		Dim objText As SVFText
 
-		SVFName = obj.getSVFText(ctl)
+		objText = obj.getSVFText(ctl)
 		If Opt(enumFormat.SVF).Checked = True Then
 		Else
 		End If
@@ -23,19 +23,19 @@ Partial Friend Class Form1
 		T = CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + ctl.Top))
 		L = CShort(mdConverter.TwipToMm(RptLeftMargin + ctl.Left))
 
-		innerText = "<text x=" & WQuort & L & WQuort
-		innerText = innerText & " y=" & WQuort & T & WQuort
-		innerText = innerText & " font-size=" & WQuort & CShort(mdConverter.TwipToMm((ctl.Height))) & WQuort
-		innerText = innerText & " width=" & WQuort & CShort(mdConverter.TwipToMm((ctl.Width))) & WQuort
+		strSvgText = "<text x=" & WQuort & L & WQuort
+		strSvgText = strSvgText & " y=" & WQuort & T & WQuort
+		strSvgText = strSvgText & " font-size=" & WQuort & CShort(mdConverter.TwipToMm((ctl.Height))) & WQuort
+		strSvgText = strSvgText & " width=" & WQuort & CShort(mdConverter.TwipToMm((ctl.Width))) & WQuort
 
 		'Access.Labelにはフィールドが無い為フィールドに格納されている色等を取得する事が出来ない
 		'for Access.Label
 		'label似は色指定がない。
-		innerText = innerText & " fill=" & WQuort & "black" & WQuort
-		innerText = innerText & " stroke=" & WQuort & "none" & WQuort
+		strSvgText = strSvgText & " fill=" & WQuort & "black" & WQuort
+		strSvgText = strSvgText & " stroke=" & WQuort & "none" & WQuort
 
 		'font-family
-		innerText = innerText & " font-family=" & WQuort & "'" & ctl.FontName & "'" & WQuort
+		strSvgText = strSvgText & " font-family=" & WQuort & "'" & ctl.FontName & "'" & WQuort
 		' Values 0 and 1 add no text-anchor, so the SVG default start anchor applies.
 		Select Case ctl.TextAlign
 			'Microsoftのヘルプでは
@@ -52,15 +52,15 @@ Partial Friend Class Form1
 			Case 0
 			Case 1
 			Case 2
-				innerText = innerText & " text-anchor=" & WQuort & "middle" & WQuort
+				strSvgText = strSvgText & " text-anchor=" & WQuort & "middle" & WQuort
 			Case 3
-				innerText = innerText & " text-anchor=" & WQuort & "end" & WQuort
+				strSvgText = strSvgText & " text-anchor=" & WQuort & "end" & WQuort
 			Case 4
 				'両端
-				innerText = innerText & " textLength=" & WQuort & CShort(mdConverter.TwipToMm((ctl.Width))) & WQuort
-				innerText = innerText & " lengthAdjust=" & WQuort & "spacingAndGlyphs" & WQuort
+				strSvgText = strSvgText & " textLength=" & WQuort & CShort(mdConverter.TwipToMm((ctl.Width))) & WQuort
+				strSvgText = strSvgText & " lengthAdjust=" & WQuort & "spacingAndGlyphs" & WQuort
 		End Select
-		innerText = innerText & ">" & System.Security.SecurityElement.Escape(ctl.Caption) & "</text>" & vbNewLine
+		strSvgText = strSvgText & ">" & System.Security.SecurityElement.Escape(ctl.Caption) & "</text>" & vbNewLine
 
 		'出力
 		'名称<text x='1' y='1' font-size='10' font-weight="normal" text-anchor='middle'>課題名</text>
@@ -101,33 +101,33 @@ Partial Friend Class Form1
 					'繰り返し
 					T = CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + ctl.Top + sectionHeightList(enumSection.Detail) * i))
 					'名称<text x='1' y='1' font-size='10' font-weight="normal" text-anchor='middle'>課題名</text>
-					innerText = innerText & "<text x=" & WQuort & L & WQuort
-					innerText = innerText & " y=" & WQuort & T & WQuort
-					innerText = innerText & " font-size=" & WQuort & CShort(mdConverter.TwipToMm(ctl.Height)) & WQuort
-					innerText = innerText & " width=" & WQuort & CShort(mdConverter.TwipToMm(ctl.Width)) & WQuort
+					strSvgText = strSvgText & "<text x=" & WQuort & L & WQuort
+					strSvgText = strSvgText & " y=" & WQuort & T & WQuort
+					strSvgText = strSvgText & " font-size=" & WQuort & CShort(mdConverter.TwipToMm(ctl.Height)) & WQuort
+					strSvgText = strSvgText & " width=" & WQuort & CShort(mdConverter.TwipToMm(ctl.Width)) & WQuort
 
 					'for Access.Label
 					'label似は色指定がない。
-					innerText = innerText & " fill=" & WQuort & "black" & WQuort
-					innerText = innerText & " stroke=" & WQuort & "none" & WQuort
+					strSvgText = strSvgText & " fill=" & WQuort & "black" & WQuort
+					strSvgText = strSvgText & " stroke=" & WQuort & "none" & WQuort
 
 					'font-family
-					innerText = innerText & " font-family=" & WQuort & "'" & ctl.FontName & "'" & WQuort
+					strSvgText = strSvgText & " font-family=" & WQuort & "'" & ctl.FontName & "'" & WQuort
 					Select Case ctl.TextAlign
 						Case 0
 						Case 1
 						Case 2
-							innerText = innerText & " text-anchor=" & WQuort & "middle" & WQuort
+							strSvgText = strSvgText & " text-anchor=" & WQuort & "middle" & WQuort
 						Case 3
-							innerText = innerText & " text-anchor=" & WQuort & "end" & WQuort
+							strSvgText = strSvgText & " text-anchor=" & WQuort & "end" & WQuort
 						Case 4
 							'両端
-							innerText = innerText & " textLength=" & WQuort & CShort(mdConverter.TwipToMm((ctl.Width))) & WQuort
-							innerText = innerText & " lengthAdjust=" & WQuort & "spacingAndGlyphs" & WQuort
+							strSvgText = strSvgText & " textLength=" & WQuort & CShort(mdConverter.TwipToMm((ctl.Width))) & WQuort
+							strSvgText = strSvgText & " lengthAdjust=" & WQuort & "spacingAndGlyphs" & WQuort
 					End Select
 					' Copies get the index appended to the caption, so copy 1 reads Caption &
 					' "1" while the first one has no suffix.
-					innerText = innerText & ">" & System.Security.SecurityElement.Escape(ctl.Caption) & i & "</text>" & vbNewLine
+					strSvgText = strSvgText & ">" & System.Security.SecurityElement.Escape(ctl.Caption) & i & "</text>" & vbNewLine
 
 					'出力
 					'名称<text x='1' y='1' font-size='10' font-weight="normal" text-anchor='middle'>課題名</text>
@@ -154,9 +154,9 @@ Partial Friend Class Form1
 				Next i
 			End If
 		End If
-		SVFName = Nothing
+		objText = Nothing
 		' Only the SVG text is returned, and the Java lines build up in strJavaDoc across
 		' calls.
-		convertLabel2SVFText2 = innerText
+		convertLabel2SVFText2 = strSvgText
 	End Function
 End Class

@@ -58,14 +58,14 @@ Partial Friend Class Form1
     ''' </summary>
     Private Function convertLine2SVFLine(ByRef ctl As Access.Control) As String
         Dim conv As Converter = New Converter
-        Dim svfp As SVFLine = conv.getSVFLine(ctl)
+        Dim svfl As SVFLine = conv.getSVFLine(ctl)
         Dim wrkstr As String
-        wrkstr = "<line x1=" & WQuort & CShort(TwipToMm(RptLeftMargin + svfp.X1)) & WQuort & " y1=" & WQuort & CShort(TwipToMm(lngTopPoj(ctl.Section) + svfp.Y1)) & WQuort & " x2=" & WQuort & CShort(TwipToMm(RptLeftMargin + svfp.X2)) & WQuort & " y2=" & WQuort & CShort(TwipToMm(lngTopPoj(ctl.Section) + svfp.Y2)) & WQuort & " stroke=" & WQuort & "black" & WQuort & " stroke-width=" & WQuort & "10" & WQuort
+        wrkstr = "<line x1=" & WQuort & CShort(TwipToMm(RptLeftMargin + svfl.X1)) & WQuort & " y1=" & WQuort & CShort(TwipToMm(lngTopPoj(ctl.Section) + svfl.Y1)) & WQuort & " x2=" & WQuort & CShort(TwipToMm(RptLeftMargin + svfl.X2)) & WQuort & " y2=" & WQuort & CShort(TwipToMm(lngTopPoj(ctl.Section) + svfl.Y2)) & WQuort & " stroke=" & WQuort & "black" & WQuort & " stroke-width=" & WQuort & "10" & WQuort
 
-        strJavaDoc = strJavaDoc & "            out.println(" & WQuort & "<line x1='" & CShort(TwipToMm(RptLeftMargin + svfp.X1)) & "' y1='" & CShort(TwipToMm(lngTopPoj(ctl.Section) + svfp.Y1)) & "' x2='" & CShort(TwipToMm(RptLeftMargin + svfp.X2)) & "' y2='" & CShort(TwipToMm(lngTopPoj(ctl.Section) + svfp.Y2)) & "' stroke='black' stroke-width='10'"
+        strJavaDoc = strJavaDoc & "            out.println(" & WQuort & "<line x1='" & CShort(TwipToMm(RptLeftMargin + svfl.X1)) & "' y1='" & CShort(TwipToMm(lngTopPoj(ctl.Section) + svfl.Y1)) & "' x2='" & CShort(TwipToMm(RptLeftMargin + svfl.X2)) & "' y2='" & CShort(TwipToMm(lngTopPoj(ctl.Section) + svfl.Y2)) & "' stroke='black' stroke-width='10'"
         ' LineType 0, 5 and any unlisted value add no dasharray, so the line is drawn solid. In
         ' the 0.1 mm units, 30,30 means 3 mm dashes with 3 mm gaps.
-        Select Case svfp.LineType
+        Select Case svfl.LineType
             Case 0
             Case 3
                 wrkstr = wrkstr & " stroke-dasharray=" & WQuort & "30,30" & WQuort
@@ -85,7 +85,7 @@ Partial Friend Class Form1
         ' This closes both the element and the Java println statement that the earlier line
         ' opened.
         strJavaDoc = strJavaDoc & " />" & WQuort & ");" & vbNewLine
-        svfp = Nothing
+        svfl = Nothing
         convertLine2SVFLine = wrkstr
     End Function
     ''' <summary>
@@ -94,12 +94,12 @@ Partial Friend Class Form1
     ''' </summary>
     Private Function convertRectangle2SVFBox(ByRef ctl As Access.Control) As String
         Dim conv As Converter = New Converter
-        Dim svfp As SVFBox = conv.getSVFBox(ctl)
+        Dim svfb As SVFBox = conv.getSVFBox(ctl)
         Dim wrkstr As String
-        wrkstr = "<rect x=" & WQuort & CShort(TwipToMm(RptLeftMargin + svfp.X1)) & WQuort & " y=" & WQuort & CShort(TwipToMm(lngTopPoj(ctl.Section) + svfp.Y1)) & WQuort & " width=" & WQuort & CShort(TwipToMm(svfp.X2 - svfp.X1)) & WQuort & " height=" & WQuort & CShort(TwipToMm(svfp.Y2 - svfp.Y1)) & WQuort & " fill=" & WQuort & "none" & WQuort & " stroke=" & WQuort & "black" & WQuort & " stroke-width=" & WQuort & "10" & WQuort
+        wrkstr = "<rect x=" & WQuort & CShort(TwipToMm(RptLeftMargin + svfb.X1)) & WQuort & " y=" & WQuort & CShort(TwipToMm(lngTopPoj(ctl.Section) + svfb.Y1)) & WQuort & " width=" & WQuort & CShort(TwipToMm(svfb.X2 - svfb.X1)) & WQuort & " height=" & WQuort & CShort(TwipToMm(svfb.Y2 - svfb.Y1)) & WQuort & " fill=" & WQuort & "none" & WQuort & " stroke=" & WQuort & "black" & WQuort & " stroke-width=" & WQuort & "10" & WQuort
 
-        strJavaDoc = strJavaDoc & "            out.println(" & WQuort & "<rect x='" & CShort(TwipToMm(RptLeftMargin + svfp.X1)) & "' y='" & CShort(TwipToMm(lngTopPoj(ctl.Section) + svfp.Y1)) & "' width='" & CShort(TwipToMm(svfp.X2 - svfp.X1)) & "' height='" & CShort(TwipToMm(svfp.Y2 - svfp.Y1)) & "' fill='none' stroke='black' stroke-width='10'"
-        Select Case svfp.LineType
+        strJavaDoc = strJavaDoc & "            out.println(" & WQuort & "<rect x='" & CShort(TwipToMm(RptLeftMargin + svfb.X1)) & "' y='" & CShort(TwipToMm(lngTopPoj(ctl.Section) + svfb.Y1)) & "' width='" & CShort(TwipToMm(svfb.X2 - svfb.X1)) & "' height='" & CShort(TwipToMm(svfb.Y2 - svfb.Y1)) & "' fill='none' stroke='black' stroke-width='10'"
+        Select Case svfb.LineType
             Case 0
             Case 3
                 wrkstr = wrkstr & " stroke-dasharray=" & WQuort & "30,30" & WQuort
@@ -117,7 +117,7 @@ Partial Friend Class Form1
         End Select
         wrkstr = wrkstr & " />" + vbNewLine
         strJavaDoc = strJavaDoc & " />" & WQuort & ");" & vbNewLine
-        svfp = Nothing
+        svfb = Nothing
         convertRectangle2SVFBox = wrkstr
     End Function
 

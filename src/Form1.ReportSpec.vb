@@ -10,8 +10,8 @@ Partial Friend Class Form1
         Dim c1 As Access.Control
         Dim t As Object
 
-        Dim reportNull As Access.Report
-        Dim reportDummy As Access.Report
+        Dim rptTarget As Access.Report
+        Dim rptOriginal As Access.Report
 
         ' The reference report is itself named "original". Asking for it returns before any log or
         ' report is opened, so nothing is written.
@@ -31,17 +31,17 @@ Partial Friend Class Form1
 		System.Windows.Forms.Application.DoEvents()
 
 		'レポートオブジェクトを取得する
-		reportNull = UpgradeSupport.AccessApplication_definst.Reports(0)
+		rptTarget = UpgradeSupport.AccessApplication_definst.Reports(0)
 
         UpgradeSupport.AccessApplication_definst.DoCmd.OpenReport("original", Access.AcView.acViewDesign)
         System.Windows.Forms.Application.DoEvents()
 
         'レポートオブジェクトを取得する
-        reportDummy = UpgradeSupport.AccessApplication_definst.Reports(1)
+        rptOriginal = UpgradeSupport.AccessApplication_definst.Reports(1)
 
 
         '印刷のコントロールのループ
-        For Each c1 In reportNull.Controls
+        For Each c1 In rptTarget.Controls
             Select Case c1.ControlType
                 Case Access.AcControlType.acLine
                     For Each t In c1.Properties
@@ -57,8 +57,8 @@ Partial Friend Class Form1
                                 ' Each property is compared with the same property of control
                                 ' "Line1" in the reference report. Only values that differ are
                                 ' logged, and the target's value is the one written.
-                                If c1.Properties(t.Name) <> reportDummy.Controls("Line1").Properties(t.Name) Then
-                                    writeLog(1, CStr(Now), reportNull.Name, "Line", c1.Name, t.Name, t.value)
+                                If c1.Properties(t.Name) <> rptOriginal.Controls("Line1").Properties(t.Name) Then
+                                    writeLog(1, CStr(Now), rptTarget.Name, "Line", c1.Name, t.Name, t.value)
                                 End If
                         End Select
                     Next
@@ -71,8 +71,8 @@ Partial Friend Class Form1
                             Case "Section"
                             Case "EventProcPrefix"
                             Case Else
-                                If c1.Properties(t.Name) <> reportDummy.Controls("Box2").Properties(t.Name) Then
-                                    writeLog(2, CStr(Now), reportNull.Name, "Box", c1.Name, t.Name, t.value)
+                                If c1.Properties(t.Name) <> rptOriginal.Controls("Box2").Properties(t.Name) Then
+                                    writeLog(2, CStr(Now), rptTarget.Name, "Box", c1.Name, t.Name, t.value)
                                 End If
                         End Select
                     Next
@@ -85,8 +85,8 @@ Partial Friend Class Form1
                             Case "Section"
                             Case "EventProcPrefix"
                             Case Else
-                                If c1.Properties(t.Name) <> reportDummy.Controls("Label3").Properties(t.Name) Then
-                                    writeLog(3, CStr(Now), reportNull.Name, "Label", c1.Name, t.Name, t.value)
+                                If c1.Properties(t.Name) <> rptOriginal.Controls("Label3").Properties(t.Name) Then
+                                    writeLog(3, CStr(Now), rptTarget.Name, "Label", c1.Name, t.Name, t.value)
                                 End If
                         End Select
                     Next
@@ -101,14 +101,14 @@ Partial Friend Class Form1
                             ' Text boxes also skip Text, which the other control types do compare.
                             Case "Text"
                             Case Else
-                                If c1.Properties(t.Name) <> reportDummy.Controls("Text4").Properties(t.Name) Then
-                                    writeLog(4, CStr(Now), reportNull.Name, "Text", c1.Name, t.Name, t.value)
+                                If c1.Properties(t.Name) <> rptOriginal.Controls("Text4").Properties(t.Name) Then
+                                    writeLog(4, CStr(Now), rptTarget.Name, "Text", c1.Name, t.Name, t.value)
                                 End If
                         End Select
                     Next
                 Case Else
                     ' Any other control type goes to the error log, with an empty value column.
-                    writeLog(5, CStr(Now), reportNull.Name, "Error", c1.Name, _
+                    writeLog(5, CStr(Now), rptTarget.Name, "Error", c1.Name, _
                                 "このコントロールは変換対象ではありません。", "")
             End Select
 
@@ -117,9 +117,9 @@ Partial Friend Class Form1
         Finally
         'レポートオブジェクトを閉じる（途中で例外が起きても、レポートとログファイルを閉じる）
         UpgradeSupport.AccessApplication_definst.DoCmd.Close(Access.AcObjectType.acReport, "original", Access.AcCloseSave.acSaveNo)
-        reportDummy = Nothing
+        rptOriginal = Nothing
         UpgradeSupport.AccessApplication_definst.DoCmd.Close(Access.AcObjectType.acReport, strReportName, Access.AcCloseSave.acSaveNo)
-        reportNull = Nothing
+        rptTarget = Nothing
 
 		' ログファイルを閉じる
 		Call closeLog()
