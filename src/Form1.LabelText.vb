@@ -50,9 +50,9 @@ Partial Friend Class Form1
 
 		strSvgText = strSvgText & " y=" & WQuort & CStr(lngTop) & WQuort
 
-		strSvgText = strSvgText & " font-size=" & WQuort & CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Height)))) & WQuort
+		strSvgText = strSvgText & " font-size=" & WQuort & CStr(CShort(mdConverter.TwipToMm(ctl.Height))) & WQuort
 
-		strSvgText = strSvgText & " width=" & WQuort & CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Width)))) & WQuort
+		strSvgText = strSvgText & " width=" & WQuort & CStr(CShort(mdConverter.TwipToMm(ctl.Width))) & WQuort
 
 		strSvgText = strSvgText & " fill=" & WQuort & "black" & WQuort
 		strSvgText = strSvgText & " stroke=" & WQuort & "none" & WQuort
@@ -82,7 +82,7 @@ Partial Friend Class Form1
 				'Specifies that an adjustment should be made to each glyph and spacing between glyphs so that the primary text is on a continuous path with the computed text length specified by the textLength attribute.
 
 				strSvgText = strSvgText & " textLength=" & WQuort &
-						CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Width)))) & WQuort
+						CStr(CShort(mdConverter.TwipToMm(ctl.Width))) & WQuort
 				strSvgText = strSvgText & " lengthAdjust=" & WQuort & "spacingAndGlyphs" & WQuort
 
 		End Select
@@ -93,9 +93,9 @@ Partial Friend Class Form1
 		' Attributes use single quotes because the whole element sits inside a double-quoted Java
 		' string literal.
 		strJavaDoc = strJavaDoc & "            out.println(" & WQuort & "<text x='" & lngLeft & "'" & " y='" & lngTop & "'"
-		strJavaDoc = strJavaDoc & " font-size='" & CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Height)))) & "'"
+		strJavaDoc = strJavaDoc & " font-size='" & CStr(CShort(mdConverter.TwipToMm(ctl.Height))) & "'"
 
-		strJavaDoc = strJavaDoc & " width='" & CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Width)))) & "'"
+		strJavaDoc = strJavaDoc & " width='" & CStr(CShort(mdConverter.TwipToMm(ctl.Width))) & "'"
 
 		strJavaDoc = strJavaDoc & " fill='black'"
 		strJavaDoc = strJavaDoc & " stroke='none'" '黒枠無し
@@ -117,7 +117,7 @@ Partial Friend Class Form1
 
 			Case 4	'両端
 
-				strJavaDoc = strJavaDoc & " textLength='" & CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Width)))) & "'"
+				strJavaDoc = strJavaDoc & " textLength='" & CStr(CShort(mdConverter.TwipToMm(ctl.Width))) & "'"
 
 				strJavaDoc = strJavaDoc & " lengthAdjust='spacingAndGlyphs'"
 
@@ -136,15 +136,15 @@ Partial Friend Class Form1
 					' Each copy moves down by i detail-section heights before conversion. For
 					' example, with a detail height of 600 twips, copy 2 adds 1200 twips to the
 					' top.
-					lngTop = CShort(mdConverter.TwipToMm(CDbl(lngTopPoj(ctl.Section) + ctl.Top + (sectionHeightList(enumSection.Detail) * i))))
+					lngTop = CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + ctl.Top + (sectionHeightList(enumSection.Detail) * i)))
 
 					strSvgText = strSvgText & "<text x=" & WQuort & CStr(lngLeft) & WQuort
 
 					strSvgText = strSvgText & " y=" & WQuort & CStr(lngTop) & WQuort
 
-					strSvgText = strSvgText & " font-size=" & WQuort & CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Height)))) & WQuort
+					strSvgText = strSvgText & " font-size=" & WQuort & CStr(CShort(mdConverter.TwipToMm(ctl.Height))) & WQuort
 
-					strSvgText = strSvgText & " width=" & WQuort & CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Width)))) & WQuort
+					strSvgText = strSvgText & " width=" & WQuort & CStr(CShort(mdConverter.TwipToMm(ctl.Width))) & WQuort
 
 					strSvgText = strSvgText & " fill=" & WQuort & "black" & WQuort
 					strSvgText = strSvgText & " stroke=" & WQuort & "none" & WQuort
@@ -166,7 +166,7 @@ Partial Friend Class Form1
 						Case 4	'両端
 
 							strSvgText = strSvgText & " textLength=" & WQuort &
-									CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Width)))) & WQuort
+									CStr(CShort(mdConverter.TwipToMm(ctl.Width))) & WQuort
 
 							strSvgText = strSvgText & " lengthAdjust=" & WQuort & "spacingAndGlyphs" & WQuort
 
@@ -177,9 +177,9 @@ Partial Friend Class Form1
 					strSvgText = strSvgText & ">" & System.Security.SecurityElement.Escape(ctl.Caption) & i & "</text>" & vbCrLf
 
 					strJavaDoc = strJavaDoc & "            out.println(" & WQuort & "<text x='" & lngLeft & "'" & " y='" & lngTop & "'"
-					strJavaDoc = strJavaDoc & " font-size='" & CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Height)))) & "'"
+					strJavaDoc = strJavaDoc & " font-size='" & CStr(CShort(mdConverter.TwipToMm(ctl.Height))) & "'"
 
-					strJavaDoc = strJavaDoc & " width='" & CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Width)))) & "'"
+					strJavaDoc = strJavaDoc & " width='" & CStr(CShort(mdConverter.TwipToMm(ctl.Width))) & "'"
 
 					strJavaDoc = strJavaDoc & " fill='black'"
 					strJavaDoc = strJavaDoc & " stroke='none'"
@@ -201,7 +201,7 @@ Partial Friend Class Form1
 						Case 4	'両端
 
 							strJavaDoc = strJavaDoc & " textLength='" &
-								CStr(CShort(mdConverter.TwipToMm(CDbl(ctl.Width)))) & "'"
+								CStr(CShort(mdConverter.TwipToMm(ctl.Width))) & "'"
 							strJavaDoc = strJavaDoc & " lengthAdjust='spacingAndGlyphs'"
 
 					End Select

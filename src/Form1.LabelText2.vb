@@ -25,8 +25,8 @@ Partial Friend Class Form1
 
 		strSvgText = "<text x=" & WQuort & L & WQuort
 		strSvgText = strSvgText & " y=" & WQuort & T & WQuort
-		strSvgText = strSvgText & " font-size=" & WQuort & CShort(mdConverter.TwipToMm((ctl.Height))) & WQuort
-		strSvgText = strSvgText & " width=" & WQuort & CShort(mdConverter.TwipToMm((ctl.Width))) & WQuort
+		strSvgText = strSvgText & " font-size=" & WQuort & CShort(mdConverter.TwipToMm(ctl.Height)) & WQuort
+		strSvgText = strSvgText & " width=" & WQuort & CShort(mdConverter.TwipToMm(ctl.Width)) & WQuort
 
 		'Access.Labelにはフィールドが無い為フィールドに格納されている色等を取得する事が出来ない
 		'for Access.Label
@@ -57,7 +57,7 @@ Partial Friend Class Form1
 				strSvgText = strSvgText & " text-anchor=" & WQuort & "end" & WQuort
 			Case 4
 				'両端
-				strSvgText = strSvgText & " textLength=" & WQuort & CShort(mdConverter.TwipToMm((ctl.Width))) & WQuort
+				strSvgText = strSvgText & " textLength=" & WQuort & CShort(mdConverter.TwipToMm(ctl.Width)) & WQuort
 				strSvgText = strSvgText & " lengthAdjust=" & WQuort & "spacingAndGlyphs" & WQuort
 		End Select
 		strSvgText = strSvgText & ">" & System.Security.SecurityElement.Escape(ctl.Caption) & "</text>" & vbNewLine
@@ -82,7 +82,7 @@ Partial Friend Class Form1
 				strJavaDoc = strJavaDoc & " text-anchor='end'"
 			Case 4
 				'両端揃え
-				strJavaDoc = strJavaDoc & " textLength='" & CShort(mdConverter.TwipToMm((ctl.Width))) & "'"
+				strJavaDoc = strJavaDoc & " textLength='" & CShort(mdConverter.TwipToMm(ctl.Width)) & "'"
 				strJavaDoc = strJavaDoc & " lengthAdjust='spacingAndGlyphs'"
 
 		End Select
@@ -122,7 +122,7 @@ Partial Friend Class Form1
 							strSvgText = strSvgText & " text-anchor=" & WQuort & "end" & WQuort
 						Case 4
 							'両端
-							strSvgText = strSvgText & " textLength=" & WQuort & CShort(mdConverter.TwipToMm((ctl.Width))) & WQuort
+							strSvgText = strSvgText & " textLength=" & WQuort & CShort(mdConverter.TwipToMm(ctl.Width)) & WQuort
 							strSvgText = strSvgText & " lengthAdjust=" & WQuort & "spacingAndGlyphs" & WQuort
 					End Select
 					' Copies get the index appended to the caption, so copy 1 reads Caption &
@@ -146,7 +146,7 @@ Partial Friend Class Form1
 							strJavaDoc = strJavaDoc & " text-anchor='end'"
 						Case 4
 							'両端揃え
-							strJavaDoc = strJavaDoc & " textLength='" & CShort(mdConverter.TwipToMm((ctl.Width))) & "'"
+							strJavaDoc = strJavaDoc & " textLength='" & CShort(mdConverter.TwipToMm(ctl.Width)) & "'"
 							strJavaDoc = strJavaDoc & " lengthAdjust='spacingAndGlyphs'"
 
 					End Select

@@ -15,8 +15,8 @@ Partial Friend Class Form1
         SVFField = converter.getSVFField(ctl)
         ' The vertical position adds the section's offset to the control's top. CShort rounds to a
         ' whole number and throws OverflowException above 32767.
-        lngTop = CShort(mdConverter.TwipToMm(CDbl(lngTopPoj(ctl.Section) + ctl.Top)))
-        lngLeft = CShort(mdConverter.TwipToMm(CDbl(RptLeftMargin + ctl.Left)))
+        lngTop = CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + ctl.Top))
+        lngLeft = CShort(mdConverter.TwipToMm(RptLeftMargin + ctl.Left))
         myTextBox = "<text x=" & WQuort & lngLeft & WQuort
         myTextBox = myTextBox & " y=" & WQuort & lngTop & WQuort
         myTextBox = myTextBox & " font-size=" & WQuort & CShort(mdConverter.TwipToMm(ctl.Height)) & WQuort
@@ -74,7 +74,7 @@ Partial Friend Class Form1
                     ' Each extra detail row moves down by one detail-section height times its
                     ' index, so the first repeat is one section height below the original. Left,
                     ' size and font stay the same.
-                    lngTop = CShort(mdConverter.TwipToMm(CDbl(lngTopPoj(ctl.Section) + ctl.Top + sectionHeightList(enumSection.Detail) * lngDetailCount)))
+                    lngTop = CShort(mdConverter.TwipToMm(lngTopPoj(ctl.Section) + ctl.Top + sectionHeightList(enumSection.Detail) * lngDetailCount))
                     myTextBox = myTextBox & "<text x=" & WQuort & lngLeft & WQuort
                     myTextBox = myTextBox & " y=" & WQuort & lngTop & WQuort
                     myTextBox = myTextBox & " font-size=" & WQuort & CShort(mdConverter.TwipToMm(ctl.Height)) & WQuort
