@@ -292,7 +292,7 @@ Partial Friend Class Form1
         getDetailSectionRepeatCount = llngDetailSectionRepeatCount
     End Function
 
-    'Form1.lngDetailSectionRepeatCount をフォームに設定する
+    'PublicVariables.llngDetailSectionRepeatCount を設定する
     ' 最初にレポートを開いた際に１回だけ実行する
     Private Function setDetailSectionRepeatCount(ByRef rpt As Access.Report) As Integer
 
@@ -315,7 +315,7 @@ Partial Friend Class Form1
             llngDetailSectionRepeatCount = 0
         Else
             '2005/11/09
-            ' 詳細セクション繰り返し回数を求める (llngDetailSectionRepeatCOunt)
+            ' 詳細セクション繰り返し回数を求める (llngDetailSectionRepeatCount)
             llngDetailSectionRepeatCount = Int((newPaperHeight - objPrinter.TopMargin - objPrinter.BottomMargin - getTotalHeight(23) - getTotalHeight(2)) / sectionHeightList(enumSection.Detail))
         End If
         ' 目盛り (lngTopPoj(1), lngTopPoj(4)) 系の定数の値をCM単位で求める
